@@ -360,10 +360,11 @@ PTT1:
                     Form1.Hide()
                 End If
 
-                ' The counter resets on the seventh counted error. Unless the cancel flag is 1,
-                ' WiFi is powered off, the adapter reset and the automatic DTC dialog re-armed;
-                ' the cancel flag is cleared either way, so it spares only one reset.
-                If ECU_COMM_ERR_COUNT > 6 Then
+                ' The counter resets on the seventeenth counted error, after the notice at the
+                ' tenth. Unless the cancel flag is 1, WiFi is powered off, the trip reset and the
+                ' automatic DTC dialog re-armed; the cancel flag is cleared either way, so it
+                ' spares only one reset.
+                If ECU_COMM_ERR_COUNT > 16 Then
                     ECU_COMM_ERR_COUNT = 0
                     Form1.Show()
                     Form11.Hide()

@@ -297,7 +297,7 @@ Module daltalor
         Dim num3 As Integer
         Dim num4 As Integer
         ' Timer counts seconds since midnight, so this value runs from 0 to 86400.
-        YUN_BI_TIME_CUR = CInt(Timer)
+        YUN_BI_TIME_CUR = CInt(DateAndTime.Timer)
         If pre_YUN_BI_TIME >= 86400 Then pre_YUN_BI_TIME = 0
         ' A jump of more than 3 seconds either way, such as midnight rollover or a long gap
         ' between calls, clears the day's totals.
