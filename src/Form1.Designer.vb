@@ -54,6 +54,11 @@ Partial Class Form1
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Name = "Panel1"
         '
+        'SerialPort1
+        '
+        ' A short read time-out: under Mono, ReadExisting waits for data when none has come.
+        Me.SerialPort1.ReadTimeout = 1
+        '
         'Timer1
         '
         Me.Timer1.Interval = 10
