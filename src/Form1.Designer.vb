@@ -24,6 +24,12 @@ Partial Class Form1
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MenuItem4 = New System.Windows.Forms.MenuItem
+        Me.MenuItem5 = New System.Windows.Forms.MenuItem
+        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.MenuItem7 = New System.Windows.Forms.MenuItem
+        Me.MenuItem8 = New System.Windows.Forms.MenuItem
+        Me.MenuItem9 = New System.Windows.Forms.MenuItem
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
@@ -35,6 +41,12 @@ Partial Class Form1
         '
         'MenuItem1
         '
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem4)
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem5)
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem6)
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem7)
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem8)
+        Me.MenuItem1.MenuItems.Add(Me.MenuItem9)
         Me.MenuItem1.MenuItems.Add(Me.MenuItem2)
         Me.MenuItem1.MenuItems.Add(Me.MenuItem3)
         Me.MenuItem1.Text = "메뉴"
@@ -46,6 +58,30 @@ Partial Class Form1
         'MenuItem3
         '
         Me.MenuItem3.Text = "종료"
+        '
+        'MenuItem4
+        '
+        Me.MenuItem4.Text = "게이지 1"
+        '
+        'MenuItem5
+        '
+        Me.MenuItem5.Text = "게이지 2"
+        '
+        'MenuItem6
+        '
+        Me.MenuItem6.Text = "게이지 3"
+        '
+        'MenuItem7
+        '
+        Me.MenuItem7.Text = "게이지 4"
+        '
+        'MenuItem8
+        '
+        Me.MenuItem8.Text = "고장진단"
+        '
+        'MenuItem9
+        '
+        Me.MenuItem9.Text = "ECU 리셋"
         '
         'Panel1
         '
@@ -79,6 +115,12 @@ Partial Class Form1
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

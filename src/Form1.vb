@@ -59,6 +59,21 @@ Public Class Form1
         Me.Close()
     End Sub
 
+    ''' <summary>게이지 1 to 4 show gauge modes 0 to 3.</summary>
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click, MenuItem5.Click, MenuItem6.Click, MenuItem7.Click
+        GAUGE_VIEW(CType(sender, MenuItem).Index - MenuItem4.Index)
+    End Sub
+
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
+        DTC_detect_code_03_flag = 3
+        Form12.ShowDialog()
+    End Sub
+
+    Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
+        DTC_detect_code_03_flag = 8
+        Form12.ShowDialog()
+    End Sub
+
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         FILE_CONFIG_SAVE()
         SerialPort1.Close()

@@ -21,4 +21,38 @@ Module Ui
         End While
         Return condition()
     End Function
+
+    Function FaultCodes() As Form12
+        Return free_obd_app.My.MyProject.Forms.Form12
+    End Function
+
+    ''' <summary>
+    ''' Runs opens, which leads to the fault-code dialog, and closes that dialog once done holds or
+    ''' time runs out; returns done. With no opens, the message loop runs until the dialog closes.
+    ''' </summary>
+    Function WhileDialog(ByVal opens As Action, ByVal done As Func(Of Boolean), ByVal seconds As Double) As Boolean
+        Dim limit As Date = Date.Now.AddSeconds(seconds)
+        Dim result As Boolean = False
+        Dim closed As Boolean = False
+        FaultCodes().TextBox1.Text = ""
+        Using watcher As New Timer()
+            watcher.Interval = 20
+            AddHandler watcher.Tick, Sub()
+                                         If Not FaultCodes().Visible Then Return
+                                         result = done()
+                                         If result OrElse Date.Now > limit Then
+                                             watcher.Stop()
+                                             FaultCodes().Close()
+                                             closed = True
+                                         End If
+                                     End Sub
+            watcher.Start()
+            If opens Is Nothing Then
+                PumpUntil(Function() closed, seconds + 5)
+            Else
+                opens()
+            End If
+        End Using
+        Return result
+    End Function
 End Module
