@@ -60,7 +60,8 @@ Module ObdAdapter
     Sub Read(ByVal lines() As String)
         For Each pair As String In lines
             Dim parts() As String = pair.Split("="c)
-            If parts.Length = 2 Then settings(parts(0).Trim()) = parts(1).Trim()
+            If parts.Length <> 2 Then Continue For
+            settings(parts(0).Trim()) = parts(1).Trim()
             If parts(0).Trim() = "codes" Then codes = New List(Of String)(parts(1).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
         Next
     End Sub
