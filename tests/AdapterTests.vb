@@ -1,8 +1,4 @@
 Public Class AdapterTests
-    Private Shared Function Gauge() As gauge
-        Return free_obd_app.My.MyProject.Forms.gauge
-    End Function
-
     <Fact>
     Public Sub Elm323IsFoundByTheSearchAndItsItemsRead()
         Using adapter As New AdapterStandIn(1, "type=1", "rpm=800", "speed=60")

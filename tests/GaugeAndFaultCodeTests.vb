@@ -1,8 +1,4 @@
 Public Class GaugeAndFaultCodeTests
-    Private Shared Function Gauge() As gauge
-        Return free_obd_app.My.MyProject.Forms.gauge
-    End Function
-
     Private Shared Function Picture() As Drawing.Bitmap
         Dim bitmap As New Drawing.Bitmap(Gauge().PictureBox1.Width, Gauge().PictureBox1.Height)
         Gauge().PictureBox1.DrawToBitmap(bitmap, New Drawing.Rectangle(0, 0, bitmap.Width, bitmap.Height))

@@ -11,7 +11,7 @@ Public Class TripAndPowerOffTests
     Public Sub TripComputerCountsDrivingTimeAndDistance()
         daltalor.car_speed = 36
         TickFor(2.5)
-        Dim seconds As Integer = CInt(free_obd_app.My.MyProject.Forms.gauge.GRA_GAUGE(25))
+        Dim seconds As Integer = CInt(Gauge().GRA_GAUGE(25))
         Assert.InRange(seconds, 2, 3)
         Assert.Equal("<> 운전(드라이브) 시간 = 00:00:0" & seconds, MY_LABEL_TXT(12))
         Assert.Equal("<> 오늘 운전 주행거리 = 0.0" & seconds & "0km", MY_LABEL_TXT(15))

@@ -22,6 +22,10 @@ Module Ui
         Return condition()
     End Function
 
+    Function Gauge() As gauge
+        Return free_obd_app.My.MyProject.Forms.gauge
+    End Function
+
     Function FaultCodes() As Form12
         Return free_obd_app.My.MyProject.Forms.Form12
     End Function

@@ -42,9 +42,12 @@ Module ObdAdapter
             ' A bare CR repeats the last command, as the adapter does.
             If command = "" Then command = last
             last = command
-            If settings.ContainsKey("state") AndAlso IO.File.GetLastWriteTime(settings("state")) <> stateTime Then
-                stateTime = IO.File.GetLastWriteTime(settings("state"))
-                Read(IO.File.ReadAllLines(settings("state")))
+            If settings.ContainsKey("state") Then
+                Dim written As Date = IO.File.GetLastWriteTime(settings("state"))
+                If written <> stateTime Then
+                    stateTime = written
+                    Read(IO.File.ReadAllLines(settings("state")))
+                End If
             End If
             Dim reply As String = Answer(command)
             If reply IsNot Nothing Then
