@@ -1105,7 +1105,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(36) = LABEL_COLOR
                             MY_CHECK_TXT(36) = "가솔린 점화각도 CH2 = " & kk / 2 - 64 & " °"
-                            SERIAL_COMM_MAIN_FUNC_2(46, "" & kk / 2 - 64)
+                            SERIAL_COMM_MAIN_FUNC_2(47, "" & kk / 2 - 64)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1125,7 +1125,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(37) = LABEL_COLOR
                             MY_CHECK_TXT(37) = "가솔린 점화각도 CH3 = " & kk / 2 - 64 & " °"
-                            SERIAL_COMM_MAIN_FUNC_2(46, "" & kk / 2 - 64)
+                            SERIAL_COMM_MAIN_FUNC_2(48, "" & kk / 2 - 64)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1145,7 +1145,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(38) = LABEL_COLOR
                             MY_CHECK_TXT(38) = "가솔린 점화각도 CH4 = " & kk / 2 - 64 & " °"
-                            SERIAL_COMM_MAIN_FUNC_2(46, "" & kk / 2 - 64)
+                            SERIAL_COMM_MAIN_FUNC_2(49, "" & kk / 2 - 64)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1165,7 +1165,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(39) = LABEL_COLOR
                             MY_CHECK_TXT(39) = "가솔린 점화각도 CH5 = " & kk / 2 - 64 & " °"
-                            SERIAL_COMM_MAIN_FUNC_2(46, "" & kk / 2 - 64)
+                            SERIAL_COMM_MAIN_FUNC_2(50, "" & kk / 2 - 64)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1185,7 +1185,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(40) = LABEL_COLOR
                             MY_CHECK_TXT(40) = "가솔린 점화각도 CH6 = " & kk / 2 - 64 & " °"
-                            SERIAL_COMM_MAIN_FUNC_2(46, "" & kk / 2 - 64)
+                            SERIAL_COMM_MAIN_FUNC_2(51, "" & kk / 2 - 64)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1225,7 +1225,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(42) = LABEL_COLOR
                             MY_CHECK_TXT(42) = "가솔린 인젝션분사시간CH2=" & kk / 10 & "msec"
-                            SERIAL_COMM_MAIN_FUNC_2(52, "" & kk / 10)
+                            SERIAL_COMM_MAIN_FUNC_2(53, "" & kk / 10)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1245,7 +1245,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(43) = LABEL_COLOR
                             MY_CHECK_TXT(43) = "가솔린 인젝션분사시간CH3=" & kk / 10 & "msec"
-                            SERIAL_COMM_MAIN_FUNC_2(52, "" & kk / 10)
+                            SERIAL_COMM_MAIN_FUNC_2(54, "" & kk / 10)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1265,7 +1265,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(44) = LABEL_COLOR
                             MY_CHECK_TXT(44) = "가솔린 인젝션분사시간CH4=" & kk / 10 & "msec"
-                            SERIAL_COMM_MAIN_FUNC_2(52, "" & kk / 10)
+                            SERIAL_COMM_MAIN_FUNC_2(55, "" & kk / 10)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1285,7 +1285,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(45) = LABEL_COLOR
                             MY_CHECK_TXT(45) = "가솔린 인젝션분사시간CH5=" & kk / 10 & "msec"
-                            SERIAL_COMM_MAIN_FUNC_2(52, "" & kk / 10)
+                            SERIAL_COMM_MAIN_FUNC_2(56, "" & kk / 10)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If
@@ -1305,7 +1305,7 @@ loop_start:
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(46) = LABEL_COLOR
                             MY_CHECK_TXT(46) = "가솔린 인젝션분사시간CH6=" & kk / 10 & "msec"
-                            SERIAL_COMM_MAIN_FUNC_2(52, "" & kk / 10)
+                            SERIAL_COMM_MAIN_FUNC_2(57, "" & kk / 10)
                             LOOP_SEQ_FLAG = 0
                             LOOP_SEQ_COU = LOOP_SEQ_COU + 1
                         End If

@@ -493,7 +493,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(35) = LABEL_COLOR
         MY_CHECK_TXT(35) = "가솔린 점화각도 CH1 = " & RR / 2 - 64 & " °"
-        ' CH1 to CH6 all pass store index 46. Only display slots 35 to 40 keep the channels apart.
+        ' CH1 to CH6 pass store indexes 46 to 51, beside display slots 35 to 40.
         SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
@@ -503,7 +503,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(36) = LABEL_COLOR
         MY_CHECK_TXT(36) = "가솔린 점화각도 CH2 = " & RR / 2 - 64 & " °"
-        SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
+        SERIAL_COMM_MAIN_FUNC_2(47, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 1
@@ -512,7 +512,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(37) = LABEL_COLOR
         MY_CHECK_TXT(37) = "가솔린 점화각도 CH3 = " & RR / 2 - 64 & " °"
-        SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
+        SERIAL_COMM_MAIN_FUNC_2(48, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 1
@@ -521,7 +521,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(38) = LABEL_COLOR
         MY_CHECK_TXT(38) = "가솔린 점화각도 CH4 = " & RR / 2 - 64 & " °"
-        SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
+        SERIAL_COMM_MAIN_FUNC_2(49, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 1
@@ -530,7 +530,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(39) = LABEL_COLOR
         MY_CHECK_TXT(39) = "가솔린 점화각도 CH5 = " & RR / 2 - 64 & " °"
-        SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
+        SERIAL_COMM_MAIN_FUNC_2(50, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 1
@@ -539,7 +539,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(40) = LABEL_COLOR
         MY_CHECK_TXT(40) = "가솔린 점화각도 CH6 = " & RR / 2 - 64 & " °"
-        SERIAL_COMM_MAIN_FUNC_2(46, RR / 2 - 64)
+        SERIAL_COMM_MAIN_FUNC_2(51, RR / 2 - 64)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
 
@@ -570,7 +570,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(41) = LABEL_COLOR
         MY_CHECK_TXT(41) = "가솔린 인젝션분사시간CH1=" & RR / 10 & "msec"
-        ' CH1 to CH6 all pass store index 52. Only display slots 41 to 46 keep the channels apart.
+        ' CH1 to CH6 pass store indexes 52 to 57, beside display slots 41 to 46.
         SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
@@ -580,7 +580,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(42) = LABEL_COLOR
         MY_CHECK_TXT(42) = "가솔린 인젝션분사시간CH2=" & RR / 10 & "msec"
-        SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
+        SERIAL_COMM_MAIN_FUNC_2(53, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 2
@@ -589,7 +589,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(43) = LABEL_COLOR
         MY_CHECK_TXT(43) = "가솔린 인젝션분사시간CH3=" & RR / 10 & "msec"
-        SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
+        SERIAL_COMM_MAIN_FUNC_2(54, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 2
@@ -598,7 +598,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(44) = LABEL_COLOR
         MY_CHECK_TXT(44) = "가솔린 인젝션분사시간CH4=" & RR / 10 & "msec"
-        SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
+        SERIAL_COMM_MAIN_FUNC_2(55, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
 
@@ -608,7 +608,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(45) = LABEL_COLOR
         MY_CHECK_TXT(45) = "가솔린 인젝션분사시간CH5=" & RR / 10 & "msec"
-        SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
+        SERIAL_COMM_MAIN_FUNC_2(56, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         byte_LEN = 2
@@ -617,7 +617,7 @@ Partial Module Module1
         RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
         MY_CHECK_COLOR(46) = LABEL_COLOR
         MY_CHECK_TXT(46) = "가솔린 인젝션분사시간CH6=" & RR / 10 & "msec"
-        SERIAL_COMM_MAIN_FUNC_2(52, RR / 10)
+        SERIAL_COMM_MAIN_FUNC_2(57, RR / 10)
         IN_BUFF = Mid(IN_BUFF, byte_LEN * 2 + 1)
 
         '<-------------------------------------------->
