@@ -1944,7 +1944,7 @@ loop_start:
             If LOOP_SEQ_COU = 78 Then
                 If MY_CHECK_ENA(78) = 1 Then
                     If LOOP_SEQ_FLAG = 0 Then
-                        Form1.SerialPort1.Write("01B8" & vbCr)
+                        Form1.SerialPort1.Write("01B3" & vbCr)
                         LOOP_SEQ_FLAG = 1
                         Exit Sub
                     End If

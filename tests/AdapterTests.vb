@@ -1,13 +1,13 @@
 Public Class AdapterTests
     <Fact>
     Public Sub Elm323IsFoundByTheSearchAndItsItemsRead()
-        Using adapter As New AdapterStandIn(1, "type=1", "rpm=800", "speed=60")
+        Using adapter As New AdapterStandIn(1, "type=1", "rpm=800", "speed=60", "dpfpressure=8")
             Dim folder As String = Environment.CurrentDirectory
             Environment.CurrentDirectory = adapter.Folder
             SET_SERIAL_PORT_MODE = 0 : SET_SERIAL_PORT = 0
-            MY_CHECK_TXT(9) = "" : MY_CHECK_TXT(10) = ""
+            MY_CHECK_TXT(9) = "" : MY_CHECK_TXT(10) = "" : MY_CHECK_TXT(78) = "" : MY_CHECK_ENA(78) = 1
             Try
-                Assert.True(PumpUntil(Function() MY_CHECK_TXT(10) <> "", 60, True))
+                Assert.True(PumpUntil(Function() MY_CHECK_TXT(78) <> "", 60, True))
             Finally
                 Environment.CurrentDirectory = folder
             End Try
@@ -16,6 +16,7 @@ Public Class AdapterTests
             Assert.Equal("엔진 회전수 RPM  = 800 rpm", MY_CHECK_TXT(9))
             Assert.Equal("자동차 속도 =  60 km/h", MY_CHECK_TXT(10))
             Assert.Equal(1, MY_CHECK_COLOR(10))
+            Assert.Equal("디젤 CPF(DPF)전단압력 = 8.0 bar", MY_CHECK_TXT(78))
             Assert.Equal({800.0, 60.0}, {Gauge().GRA_GAUGE(0), Gauge().GRA_GAUGE(1)})
         End Using
     End Sub

@@ -4,8 +4,8 @@
 ' ends with CR CR >. The car's state comes from key=value arguments, and from the lines of the
 ' file named by state=FILE, read again whenever that file changes:
 '   type=0|1|2  rpm speed coolant load map intake throttle timing maf o2 trim fuelpressure fuel
-'   battery gear atf cabin outside  wheels=fl,fr,rl,rr  link=ecu,tcu,air,abs (0..3 each)
-'   codes=0133,0420 (stored fault codes)  answer=normal|nodata|silent
+'   battery gear atf cabin outside dpfpressure  wheels=fl,fr,rl,rr  link=ecu,tcu,air,abs (0..3
+'   each)  codes=0133,0420 (stored fault codes)  answer=normal|nodata|silent
 Module ObdAdapter
     Dim settings As New Dictionary(Of String, String)
     Dim stateTime As Date
@@ -159,6 +159,7 @@ Module ObdAdapter
             Case "83" : value = Num("gear", 0)
             Case "91" : value = (Num("cabin", 22) + 40) * 2
             Case "92" : value = (Num("outside", 15) + 40) * 2
+            Case "B3" : value = Num("dpfpressure", 0) * 255 / 32
             Case "C1", "C2", "C3", "C4"
                 Dim wheels() As String = Setting("wheels", "").Split(","c)
                 value = Num("speed", 0)
