@@ -1,8 +1,11 @@
 Public Class Form12
     Dim TICK_COUNT As Integer
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        gauge.TopMost = True
         Me.Close()
+    End Sub
+
+    Private Sub Form12_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        gauge.TopMost = True
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -58,8 +61,8 @@ Public Class Form12
         p2 = p2 / 2 - Me.Height / 2
         Me.Top = p2
 
-        ' The gauge form is taken off top-most while this dialog is open. It is put back only by
-        ' the close button.
+        ' The gauge form is taken off top-most while this dialog is open, and put back when it
+        ' closes.
         gauge.TopMost = False
 
         Call form_load_func()
