@@ -2182,8 +2182,8 @@ loop_start:
                     If LOOP_SEQ_FLAG = 1 Then
                         kk = SERIAL_COMM_MAIN_FUNC_4(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
-                        ' Only values 0 to 5 set ff. For any other value ff keeps whatever it held
-                        ' before, and that text is shown and passed on.
+                        ' Only values 0 to 5 set ff. Any other value leaves it empty.
+                        ff = ""
                         If kk = 0 Then ff = "PN"
                         If kk = 1 Then ff = "R."
                         If kk = 2 Then ff = "D."
@@ -2303,8 +2303,8 @@ loop_start:
                     If LOOP_SEQ_FLAG = 1 Then
                         kk = SERIAL_COMM_MAIN_FUNC_4(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
-                        ' Only values 0 to 6 set ff. Other values leave the previous text in
-                        ' place.
+                        ' Only values 0 to 6 set ff. Other values leave it empty.
+                        ff = ""
                         If kk = 0 Then ff = "MODE A"
                         If kk = 1 Then ff = "MODE B"
                         If kk = 2 Then ff = "MODE C"

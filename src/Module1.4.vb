@@ -62,8 +62,8 @@ Partial Module Module1
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
         aa = SERIAL_COMM_MAIN_FUNC_4(cc)
 
-        ' Only 0 to 5 assign ff, and 3, 4 and 5 all give "Sp". Any other value leaves ff as it
-        ' was, and ff is module-level, so the text from an earlier field or frame is reported.
+        ' Only 0 to 5 assign ff, and 3, 4 and 5 all give "Sp". Any other value leaves it empty.
+        ff = ""
         If aa = 0 Then
             ff = "PN"
         End If
@@ -146,8 +146,8 @@ Partial Module Module1
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
         aa = SERIAL_COMM_MAIN_FUNC_4(cc)
 
-        ' Only 0 to 6 assign ff. Other values keep the previous ff, which is the gear mode text
-        ' from this frame.
+        ' Only 0 to 6 assign ff. Other values leave it empty.
+        ff = ""
         If aa = 0 Then
             ff = "MODE A"
         End If
