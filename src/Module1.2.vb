@@ -120,6 +120,8 @@ Partial Module Module1
         ' unless emulation mode is on, which accepts without looking. Other types accept any reply
         ' that contains "ELM".
         If LOOP_SEQ_NUM = 2 Then
+            ' Cleared first, so a read that fails leaves no reply from an earlier port to judge.
+            in_string = ""
             in_string = Form1.SerialPort1.ReadExisting()
             If ELM323_COM = 0 Or ELM323_COM = 1 Then
                 If EMUL_MODE_FLAG = 1 Then
