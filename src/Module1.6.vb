@@ -68,90 +68,93 @@ Module sett
         ' FILE_CONFIG_SAVE, header lines included, in the same UTF-16 encoding; adding or dropping
         ' one line shifts every later value.
         myRead = New IO.StreamReader(CUR_PATH & FILE_SAVE_NAME, System.Text.Encoding.Unicode)
+        Try
 
-        '환경 설정 파일 저장 시작
-        Read_Buffer = myRead.ReadLine
-        '가솔린 분사시간 사용 연비 보정값 =
-        Read_Buffer = myRead.ReadLine
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_TEXT_GASO = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        '디젤 인젝션 분사량 사용 연비 보정값 =
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_TEXT_DES = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        '가솔린 MAP 사용 연비 보정값 =
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_TEXT_MAP = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        '1리터당 기름 가격 =
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_TEXT_WON = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        'COM 포트 번호 지정
-        Read_Buffer = myRead.ReadLine
-        ' The port name must not contain a space, and the line needs a second field, or
-        ' Read_Val(1) is out of range.
-        Read_Val = Read_Buffer.Split(" "c)
-        SET_SERIAL_PORT_NAME = Read_Val(0)
-        BT_MODE_CHECK = Val(Read_Val(1))
-        Read_Buffer = myRead.ReadLine
-        SET_SERIAL_PORT_MODE = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        'elm323 elm327 호환모드 설정  0=FREE-OBD전용  1=elm323  2=elm327
-        Read_Buffer = myRead.ReadLine
-        ELM323_COM = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        '1분 자동 기능 사용, 사용안함, 스킨에 맞춰 확대 축소 
-        Read_Val = Read_Buffer.Split(" "c)
-        CE_1_MIN_ENA_FLAG = Val(Read_Val(0))
-        MAIN_2X_VIEW = Val(Read_Val(1))
-        SKIN_MONI_FIT = Val(Read_Val(2))
-        DTC_AUTO_start = Val(Read_Val(3))
-        Read_Buffer = myRead.ReadLine
-        '스킨 지정값
-        Read_Buffer = myRead.ReadLine
-        SKIN_FILE_NAME_0 = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        SKIN_FILE_NAME_1 = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        SKIN_FILE_NAME_2 = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        SKIN_FILE_NAME_3 = Read_Buffer
-        Read_Buffer = myRead.ReadLine
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_CHECK_0 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_CHECK_1 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_CHECK_2 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        DALTALOR_CHECK_3 = Val(Read_Buffer)
+            '환경 설정 파일 저장 시작
+            Read_Buffer = myRead.ReadLine
+            '가솔린 분사시간 사용 연비 보정값 =
+            Read_Buffer = myRead.ReadLine
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_TEXT_GASO = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            '디젤 인젝션 분사량 사용 연비 보정값 =
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_TEXT_DES = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            '가솔린 MAP 사용 연비 보정값 =
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_TEXT_MAP = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            '1리터당 기름 가격 =
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_TEXT_WON = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            'COM 포트 번호 지정
+            Read_Buffer = myRead.ReadLine
+            ' The port name must not contain a space, and the line needs a second field, or
+            ' Read_Val(1) is out of range.
+            Read_Val = Read_Buffer.Split(" "c)
+            SET_SERIAL_PORT_NAME = Read_Val(0)
+            BT_MODE_CHECK = Val(Read_Val(1))
+            Read_Buffer = myRead.ReadLine
+            SET_SERIAL_PORT_MODE = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            'elm323 elm327 호환모드 설정  0=FREE-OBD전용  1=elm323  2=elm327
+            Read_Buffer = myRead.ReadLine
+            ELM323_COM = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            '1분 자동 기능 사용, 사용안함, 스킨에 맞춰 확대 축소 
+            Read_Val = Read_Buffer.Split(" "c)
+            CE_1_MIN_ENA_FLAG = Val(Read_Val(0))
+            MAIN_2X_VIEW = Val(Read_Val(1))
+            SKIN_MONI_FIT = Val(Read_Val(2))
+            DTC_AUTO_start = Val(Read_Val(3))
+            Read_Buffer = myRead.ReadLine
+            '스킨 지정값
+            Read_Buffer = myRead.ReadLine
+            SKIN_FILE_NAME_0 = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            SKIN_FILE_NAME_1 = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            SKIN_FILE_NAME_2 = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            SKIN_FILE_NAME_3 = Read_Buffer
+            Read_Buffer = myRead.ReadLine
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_CHECK_0 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_CHECK_1 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_CHECK_2 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            DALTALOR_CHECK_3 = Val(Read_Buffer)
 
-        Read_Buffer = myRead.ReadLine
-        Read_Buffer = myRead.ReadLine
-        ABS_ARARM_CONFIG_0 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        ABS_ARARM_CONFIG_1 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        ABS_ARARM_CONFIG_2 = Val(Read_Buffer)
-        Read_Buffer = myRead.ReadLine
-        ABS_ARARM_CONFIG_3 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            Read_Buffer = myRead.ReadLine
+            ABS_ARARM_CONFIG_0 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            ABS_ARARM_CONFIG_1 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            ABS_ARARM_CONFIG_2 = Val(Read_Buffer)
+            Read_Buffer = myRead.ReadLine
+            ABS_ARARM_CONFIG_3 = Val(Read_Buffer)
 
-        Read_Buffer = myRead.ReadLine
-        Read_Val = Read_Buffer.Split(" "c)
-        DISP_ECU_MODE = Val(Read_Val(0))
-        DISP_TCU_MODE = Val(Read_Val(1))
-        DISP_AUTO_AIR_MODE = Val(Read_Val(2))
-        DISP_ABS_MODE = Val(Read_Val(3))
+            Read_Buffer = myRead.ReadLine
+            Read_Val = Read_Buffer.Split(" "c)
+            DISP_ECU_MODE = Val(Read_Val(0))
+            DISP_TCU_MODE = Val(Read_Val(1))
+            DISP_AUTO_AIR_MODE = Val(Read_Val(2))
+            DISP_ABS_MODE = Val(Read_Val(3))
 
-        ' Exactly 160 lines follow; a shorter file leaves the remaining entries Nothing.
-        For j = 1 To 160
-            MY_CHECK_ENA(j) = myRead.ReadLine()
-        Next
+            ' Exactly 160 lines follow; a shorter file leaves the remaining entries Nothing.
+            For j = 1 To 160
+                MY_CHECK_ENA(j) = myRead.ReadLine()
+            Next
       
-        Read_Buffer = myRead.ReadLine
-        myRead.Close()
+            Read_Buffer = myRead.ReadLine
+        Finally
+            myRead.Close()
+        End Try
     End Sub
 
 

@@ -209,222 +209,224 @@ Public Class gauge
         Dim ts As System.IO.StreamReader
         ' The name is appended directly to CUR_PATH, so CUR_PATH must end with its separator.
         ts = New System.IO.StreamReader(sett.CUR_PATH & filename1)
+        Try
 
-        Dim letx As String
-        ' The file is made of label and value line pairs. Every ReadLine here must match that
-        ' layout, or all later fields shift.
-        letx = ts.ReadLine
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        ' A left edge beyond the working area width resets to 0, which also enables stretching
-        ' below.
-        If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then '//右位置
-            Me.Left = 0
-        Else
-            Me.Left = CInt(Val(letx))
-        End If
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        If Val(letx) > Screen.PrimaryScreen.WorkingArea.Height Then  '//右位置
-            Me.Top = 0
-        Else
-            Me.Top = CInt(Val(letx))
-        End If
-
-
-        PictureBox1.Left = 0
-        PictureBox1.Top = 0
-
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        Me.Width = CInt(Val(letx))
-        PictureBox1.Width = CInt(Val(letx))
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        Me.Height = CInt(Val(letx))
-        PictureBox1.Height = CInt(Val(letx))
-
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        Dim img As System.Drawing.Bitmap
-        ' The background image path is relative to CUR_PATH as well.
-        img = New System.Drawing.Bitmap(sett.CUR_PATH & letx)
-        PictureBox1.Image = img
-
-
-        ' Stretching happens only when SKIN_MONI_FIT = 1 and the left edge is 0, including a left
-        ' edge that was reset to 0 for being off screen. XX and YY must be taken before the
-        ' resize. A 320x240 skin on a 640x480 screen gives 2 and 2.
-        If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-            XX = CDbl(Screen.PrimaryScreen.Bounds.Width / Me.Width)
-            YY = CDbl(Screen.PrimaryScreen.Bounds.Height / Me.Height)
-            Me.Width = Screen.PrimaryScreen.Bounds.Width
-            PictureBox1.Width = Screen.PrimaryScreen.Bounds.Width
-            Me.Height = Screen.PrimaryScreen.Bounds.Height
-            PictureBox1.Height = Screen.PrimaryScreen.Bounds.Height
-            PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
-        End If
-
-        ' These pairs are read only to keep the reader in step with the file.
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then '//右位置
-        End If
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-        If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then
-        End If
-
-        letx = ts.ReadLine
-        letx = ts.ReadLine
-
-
-        For i = 0 To 30
+            Dim letx As String
+            ' The file is made of label and value line pairs. Every ReadLine here must match that
+            ' layout, or all later fields shift.
             letx = ts.ReadLine
-            ' An empty line or the end of the file (Len of Nothing is 0) ends the list, so at most
-            ' 31 entries load.
-            If Len(letx) < 1 Then '//終了
-                Exit For
+
+            letx = ts.ReadLine
+            letx = ts.ReadLine
+            ' A left edge beyond the working area width resets to 0, which also enables stretching
+            ' below.
+            If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then '//右位置
+                Me.Left = 0
+            Else
+                Me.Left = CInt(Val(letx))
             End If
 
-            '//名前
             letx = ts.ReadLine
+            letx = ts.ReadLine
+            If Val(letx) > Screen.PrimaryScreen.WorkingArea.Height Then  '//右位置
+                Me.Top = 0
+            Else
+                Me.Top = CInt(Val(letx))
+            End If
 
-            '//テキストタイトル
-            letx = ts.ReadLine
-            '//可視
-            letx = ts.ReadLine
-            TXT_VISIBLE(i) = CSByte(Val(letx))
+
+            PictureBox1.Left = 0
+            PictureBox1.Top = 0
+
 
             letx = ts.ReadLine
             letx = ts.ReadLine
-            TXT_LEFT_POSI(i) = CInt(Val(letx))
+            Me.Width = CInt(Val(letx))
+            PictureBox1.Width = CInt(Val(letx))
 
+            letx = ts.ReadLine
+            letx = ts.ReadLine
+            Me.Height = CInt(Val(letx))
+            PictureBox1.Height = CInt(Val(letx))
+
+
+            letx = ts.ReadLine
+            letx = ts.ReadLine
+            Dim img As System.Drawing.Bitmap
+            ' The background image path is relative to CUR_PATH as well.
+            img = New System.Drawing.Bitmap(sett.CUR_PATH & letx)
+            PictureBox1.Image = img
+
+
+            ' Stretching happens only when SKIN_MONI_FIT = 1 and the left edge is 0, including a left
+            ' edge that was reset to 0 for being off screen. XX and YY must be taken before the
+            ' resize. A 320x240 skin on a 640x480 screen gives 2 and 2.
             If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                ' Integer times Double rounds back to the nearest whole pixel on assignment.
-                TXT_LEFT_POSI(i) = TXT_LEFT_POSI(i) * XX
+                XX = CDbl(Screen.PrimaryScreen.Bounds.Width / Me.Width)
+                YY = CDbl(Screen.PrimaryScreen.Bounds.Height / Me.Height)
+                Me.Width = Screen.PrimaryScreen.Bounds.Width
+                PictureBox1.Width = Screen.PrimaryScreen.Bounds.Width
+                Me.Height = Screen.PrimaryScreen.Bounds.Height
+                PictureBox1.Height = Screen.PrimaryScreen.Bounds.Height
+                PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
             End If
 
-
-
+            ' These pairs are read only to keep the reader in step with the file.
             letx = ts.ReadLine
             letx = ts.ReadLine
-            TXT_TOP_POSI(i) = CInt(Val(letx))
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                TXT_TOP_POSI(i) = TXT_TOP_POSI(i) * YY
-            End If
-
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            TXT_PONT_NAME(i) = letx
-
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            TXT_PONT_SIZE(i) = CInt(Val(letx))
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                ' Font size scales by XX only.
-                TXT_PONT_SIZE(i) = TXT_PONT_SIZE(i) * XX
+            If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then '//右位置
             End If
 
             letx = ts.ReadLine
-            ' Each colour is one label line followed by R, G and B lines. FromArgb throws if any
-            ' of them is outside 0 to 255.
-            TXT_PONT_R(i) = CInt(Val(ts.ReadLine))
-            TXT_PONT_G(i) = CInt(Val(ts.ReadLine))
-            TXT_PONT_B(i) = CInt(Val(ts.ReadLine))
-
-            '//名前
             letx = ts.ReadLine
-            letx = ts.ReadLine
-
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_VISIBLE(i) = CLng(Val(letx))
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-
-            Dim sp_s() As String
-            Dim delimStr As [String]
-            delimStr = " "
-            ' The mode line is split on spaces. Mode 6 expects "6 start end".
-            sp_s = letx.Split(delimStr.ToCharArray())
-
-            SETT_GAUGE_mode(i) = CLng(Val(sp_s(0)))
-            If SETT_GAUGE_mode(i) = 6 Then
-                SETT_GAUGE_mode_start(i) = CLng(Val(sp_s(1)))
-                SETT_GAUGE_mode_end(i) = CLng(Val(sp_s(2)))
-            End If
-
-
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_max_value(i) = Val(letx)
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_min_value(i) = Val(letx)
-
-            letx = ts.ReadLine
-            SETT_GAUGE_COLOR_R(i) = CInt(Val(ts.ReadLine))
-            SETT_GAUGE_COLOR_G(i) = CInt(Val(ts.ReadLine))
-            SETT_GAUGE_COLOR_B(i) = CInt(Val(ts.ReadLine))
-
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_gul_gi(i) = CInt(Val(letx))
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                SETT_GAUGE_gul_gi(i) = SETT_GAUGE_gul_gi(i) * XX
+            If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then
             End If
 
             letx = ts.ReadLine
             letx = ts.ReadLine
 
 
-            Dim sp_ss() As String
-            Dim delimStrs As [String]
-            delimStrs = " "
-            sp_ss = letx.Split(delimStrs.ToCharArray())
+            For i = 0 To 30
+                letx = ts.ReadLine
+                ' An empty line or the end of the file (Len of Nothing is 0) ends the list, so at most
+                ' 31 entries load.
+                If Len(letx) < 1 Then '//終了
+                    Exit For
+                End If
 
-            SETT_GAUGE_len(i) = CLng(Val(sp_ss(0)))
+                '//名前
+                letx = ts.ReadLine
 
-            SETT_GAUGE_LINE_ST(i) = 0
-            ' A length of 999 marks the three-number form "999 start length", which gives the
-            ' needle an inner radius. Otherwise the needle starts at the centre.
-            If SETT_GAUGE_len(i) = 999 Then
-                SETT_GAUGE_LINE_ST(i) = CInt(Val(sp_ss(1)))
-                SETT_GAUGE_len(i) = CLng(Val(sp_ss(2)))
-            End If
+                '//テキストタイトル
+                letx = ts.ReadLine
+                '//可視
+                letx = ts.ReadLine
+                TXT_VISIBLE(i) = CSByte(Val(letx))
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                TXT_LEFT_POSI(i) = CInt(Val(letx))
+
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    ' Integer times Double rounds back to the nearest whole pixel on assignment.
+                    TXT_LEFT_POSI(i) = TXT_LEFT_POSI(i) * XX
+                End If
 
 
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                SETT_GAUGE_LINE_ST(i) = SETT_GAUGE_LINE_ST(i) * XX
-                ' Radius and length scale by XX only, even for vertical bars, while start_y scales
-                ' by YY.
-                SETT_GAUGE_len(i) = SETT_GAUGE_len(i) * XX
-            End If
 
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_start_x(i) = CLng(Val(letx))
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                SETT_GAUGE_start_x(i) = SETT_GAUGE_start_x(i) * XX
-            End If
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                TXT_TOP_POSI(i) = CInt(Val(letx))
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    TXT_TOP_POSI(i) = TXT_TOP_POSI(i) * YY
+                End If
 
-            letx = ts.ReadLine
-            letx = ts.ReadLine
-            SETT_GAUGE_start_y(i) = CLng(Val(letx))
-            If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                SETT_GAUGE_start_y(i) = SETT_GAUGE_start_y(i) * YY
-            End If
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                TXT_PONT_NAME(i) = letx
 
-        Next i
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                TXT_PONT_SIZE(i) = CInt(Val(letx))
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    ' Font size scales by XX only.
+                    TXT_PONT_SIZE(i) = TXT_PONT_SIZE(i) * XX
+                End If
 
-        ts.Close()
+                letx = ts.ReadLine
+                ' Each colour is one label line followed by R, G and B lines. FromArgb throws if any
+                ' of them is outside 0 to 255.
+                TXT_PONT_R(i) = CInt(Val(ts.ReadLine))
+                TXT_PONT_G(i) = CInt(Val(ts.ReadLine))
+                TXT_PONT_B(i) = CInt(Val(ts.ReadLine))
+
+                '//名前
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_VISIBLE(i) = CLng(Val(letx))
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+
+                Dim sp_s() As String
+                Dim delimStr As [String]
+                delimStr = " "
+                ' The mode line is split on spaces. Mode 6 expects "6 start end".
+                sp_s = letx.Split(delimStr.ToCharArray())
+
+                SETT_GAUGE_mode(i) = CLng(Val(sp_s(0)))
+                If SETT_GAUGE_mode(i) = 6 Then
+                    SETT_GAUGE_mode_start(i) = CLng(Val(sp_s(1)))
+                    SETT_GAUGE_mode_end(i) = CLng(Val(sp_s(2)))
+                End If
+
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_max_value(i) = Val(letx)
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_min_value(i) = Val(letx)
+
+                letx = ts.ReadLine
+                SETT_GAUGE_COLOR_R(i) = CInt(Val(ts.ReadLine))
+                SETT_GAUGE_COLOR_G(i) = CInt(Val(ts.ReadLine))
+                SETT_GAUGE_COLOR_B(i) = CInt(Val(ts.ReadLine))
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_gul_gi(i) = CInt(Val(letx))
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    SETT_GAUGE_gul_gi(i) = SETT_GAUGE_gul_gi(i) * XX
+                End If
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+
+
+                Dim sp_ss() As String
+                Dim delimStrs As [String]
+                delimStrs = " "
+                sp_ss = letx.Split(delimStrs.ToCharArray())
+
+                SETT_GAUGE_len(i) = CLng(Val(sp_ss(0)))
+
+                SETT_GAUGE_LINE_ST(i) = 0
+                ' A length of 999 marks the three-number form "999 start length", which gives the
+                ' needle an inner radius. Otherwise the needle starts at the centre.
+                If SETT_GAUGE_len(i) = 999 Then
+                    SETT_GAUGE_LINE_ST(i) = CInt(Val(sp_ss(1)))
+                    SETT_GAUGE_len(i) = CLng(Val(sp_ss(2)))
+                End If
+
+
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    SETT_GAUGE_LINE_ST(i) = SETT_GAUGE_LINE_ST(i) * XX
+                    ' Radius and length scale by XX only, even for vertical bars, while start_y scales
+                    ' by YY.
+                    SETT_GAUGE_len(i) = SETT_GAUGE_len(i) * XX
+                End If
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_start_x(i) = CLng(Val(letx))
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    SETT_GAUGE_start_x(i) = SETT_GAUGE_start_x(i) * XX
+                End If
+
+                letx = ts.ReadLine
+                letx = ts.ReadLine
+                SETT_GAUGE_start_y(i) = CLng(Val(letx))
+                If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
+                    SETT_GAUGE_start_y(i) = SETT_GAUGE_start_y(i) * YY
+                End If
+
+            Next i
+        Finally
+            ts.Close()
+        End Try
     End Sub
 
     Private Sub gauge_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
