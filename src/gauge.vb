@@ -104,6 +104,7 @@ Public Class gauge
                     Dim pen As System.Drawing.Pen
                     pen = New System.Drawing.Pen(c, SETT_GAUGE_gul_gi(i))
                     e.Graphics.DrawLine(pen, axPos, ayPos, bxPos, byPos)
+                    pen.Dispose()
                 Else
                     If SETT_GAUGE_mode(i) = 3 Then  '//棒グラフの場合
                         Dim lw As Integer
@@ -124,6 +125,7 @@ Public Class gauge
                         ' FillRectangle takes width before height, so the value length runs across
                         ' and gul_gi sets the thickness. The bar grows rightward from start_x.
                         e.Graphics.FillRectangle(brush, lx, ly, lh, lw)
+                        brush.Dispose()
 
                     End If
 
@@ -146,6 +148,7 @@ Public Class gauge
                         c = System.Drawing.Color.FromArgb(SETT_GAUGE_COLOR_R(i), SETT_GAUGE_COLOR_G(i), SETT_GAUGE_COLOR_B(i))
                         brush = New System.Drawing.SolidBrush(c)
                         e.Graphics.FillRectangle(brush, lx, ly, lw, lh)
+                        brush.Dispose()
                     End If
 
                     If SETT_GAUGE_mode(i) = 5 Then  '//棒グラフの場合
@@ -167,6 +170,7 @@ Public Class gauge
                         c = System.Drawing.Color.FromArgb(SETT_GAUGE_COLOR_R(i), SETT_GAUGE_COLOR_G(i), SETT_GAUGE_COLOR_B(i))
                         brush = New System.Drawing.SolidBrush(c)
                         e.Graphics.FillRectangle(brush, lx, ly, lw, lh)
+                        brush.Dispose()
                     End If
                 End If
             End If
@@ -197,6 +201,8 @@ Public Class gauge
                 CPX = TXT_LEFT_POSI(i)
                 CPY = TXT_TOP_POSI(i)
                 e.Graphics.DrawString(n, p, brush, CPX, CPY)  '//指定位置に文字列を描画
+                p.Dispose()
+                brush.Dispose()
             End If
 
         Next i
