@@ -137,8 +137,6 @@ Partial Module Module1
     Public Function SERIAL_COMM_MAIN_FUNC_4(ByRef lenn As Short) As Long
 
         Dim DD As Long
-        Dim CS, EE As UIntPtr
-        Dim itn As Short
 
         ' In emulation the counter advances only on 4-byte reads; 1- and 2-byte reads return its
         ' low byte or word.

@@ -35,14 +35,9 @@ Module daltalor
     Friend ABS_ARARM_CONFIG_3 As Integer
     Public Sub DALTALOR_TIK()
         Dim YUN_BI_TIME_CUR As Integer
-        Dim daltalor_time As Integer
-        Dim daltalor_speed As Double
-        Dim daltalor_inject As Double
         Dim daltalor_coff As Double
-        Dim daltalor_jipkye As Integer
         Dim MEM_DALTALOR_GUREP As Double
         Dim MEM_DALTALOR_YULRYO As Double
-        Dim MEM_DALTALOR_COFF As Double
         Dim i As Integer
         Dim num1 As Integer
         Dim num2 As Integer

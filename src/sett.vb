@@ -27,11 +27,6 @@ Module sett
     ''' skin.
     ''' </summary>
     Public Sub GAUGE_VIEW(ByVal a As Long)
-        Dim i As Integer
-        Dim j As Integer
-        Dim dev1 As Long
-        Dim FILE_SAVE_NAME As String
-
         MAIN_DISP_FLAG = 1
         gauge.GAUGE_MODE = a
 
@@ -58,7 +53,6 @@ Module sett
         '환경설정 파일 로딩
         Dim j As Object
         Dim FILE_SAVE_NAME As String
-        Dim TEMP_TEXT_LOAD As String
         Dim myRead As IO.StreamReader
         Dim Read_Buffer As String
         Dim Read_Val() As String
@@ -162,7 +156,6 @@ Module sett
         Dim myWrite As IO.StreamWriter
         Dim FILE_SAVE_NAME As String
         Dim j As Object
-        Dim PLAY_FILE_NAME As String
         Dim Write_Buffer As String
 
         ' Saving is skipped while this flag is 1.
