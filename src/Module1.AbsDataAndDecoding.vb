@@ -311,7 +311,7 @@ PTT1:
         Dim uuu As Integer
 
         uuu = inn
-        uuu = CInt(uuu - uuu Mod 16) / 16
+        uuu = (uuu - uuu Mod 16) / 16
         hchar1 = strcode(uuu)
         uuu = inn
         uuu = uuu Mod 16
@@ -392,7 +392,7 @@ PTT1:
         uu = im
         ' Subtracting the remainder first makes the division exact, so the conversion back to
         ' Integer cannot round the shifted value up.
-        uu = CInt(uu - uu Mod 4) / 4
+        uu = (uu - uu Mod 4) / 4
         uu = uu Mod 4
 
         If uu = 0 Then str = "사용 않음"
@@ -408,7 +408,7 @@ PTT1:
         MY_LABEL_TXT(5) = "TCU 상태= " + str
 
         uu = im
-        uu = CInt(uu - uu Mod 16) / 16
+        uu = (uu - uu Mod 16) / 16
         uu = uu Mod 4
         If uu = 0 Then str = "사용 않음"
         If uu = 1 Then
@@ -423,7 +423,7 @@ PTT1:
         MY_LABEL_TXT(7) = "공조기 상태= " + str
 
         uu = im
-        uu = CInt(uu - uu Mod 64) / 64
+        uu = (uu - uu Mod 64) / 64
         uu = uu Mod 4
         If uu = 0 Then str = "사용 않음"
         If uu = 1 Then

@@ -44,7 +44,7 @@ Module daltalor
         Dim num3 As Integer
         Dim num4 As Integer
         ' Timer counts seconds since midnight, so this value runs from 0 to 86400.
-        YUN_BI_TIME_CUR = CInt(DateAndTime.Timer)
+        YUN_BI_TIME_CUR = DateAndTime.Timer
         If pre_YUN_BI_TIME >= 86400 Then pre_YUN_BI_TIME = 0
         ' A jump of more than 3 seconds either way, such as midnight rollover or a long gap
         ' between calls, clears the day's totals.
@@ -64,9 +64,9 @@ Module daltalor
             JU_HANG_TIME_DRIVE = JU_HANG_TIME_DRIVE + 1
         End If
         '정지 대기
-        num1 = CInt((JU_HANG_TIME_DAEGI - (JU_HANG_TIME_DAEGI Mod 3600)) / 3600)
-        num4 = CInt(JU_HANG_TIME_DAEGI Mod 3600)
-        num2 = CInt((num4 - (num4 Mod 60)) / 60)
+        num1 = (JU_HANG_TIME_DAEGI - (JU_HANG_TIME_DAEGI Mod 3600)) / 3600
+        num4 = JU_HANG_TIME_DAEGI Mod 3600
+        num2 = (num4 - (num4 Mod 60)) / 60
         num4 = num4 Mod 60
         num3 = num4
         MY_LABEL_TXT(11) = "<> 신호등대기(정지)시간 = " & Format(num1, "00") & ":" & Format(num2, "00") & ":" & Format(num3, "00")
@@ -74,9 +74,9 @@ Module daltalor
         gauge.GRA_GAUGE(26) = JU_HANG_TIME_DAEGI
 
         '주행 시간
-        num1 = CInt((JU_HANG_TIME_DRIVE - (JU_HANG_TIME_DRIVE Mod 3600)) / 3600)
-        num4 = CInt(JU_HANG_TIME_DRIVE Mod 3600)
-        num2 = CInt((num4 - (num4 Mod 60)) / 60)
+        num1 = (JU_HANG_TIME_DRIVE - (JU_HANG_TIME_DRIVE Mod 3600)) / 3600
+        num4 = JU_HANG_TIME_DRIVE Mod 3600
+        num2 = (num4 - (num4 Mod 60)) / 60
         num4 = num4 Mod 60
         num3 = num4
         MY_LABEL_TXT(12) = "<> 운전(드라이브) 시간 = " & Format(num1, "00") & ":" & Format(num2, "00") & ":" & Format(num3, "00")
@@ -145,7 +145,7 @@ Module daltalor
             MEM_DALTALOR_YULRYO = MEM_DALTALOR_YULRYO + CHO_MEM_PUSH_YUL_YO(i)
             MEM_DALTALOR_GUREP = MEM_DALTALOR_GUREP + CHO_MEM_PUSH_GU_RI(i)
         Next
-        daltalor_coff = CDbl(MEM_DALTALOR_GUREP / MEM_DALTALOR_YULRYO)
+        daltalor_coff = MEM_DALTALOR_GUREP / MEM_DALTALOR_YULRYO
         MY_LABEL_TXT(19) = "<> 5분 연비 = " & Format(daltalor_coff, "#0.00") & " km/Liter"
         gauge.TXT_GAUGE(13) = Format(daltalor_coff, "#0.00km/L")
         gauge.GRA_GAUGE(13) = daltalor_coff

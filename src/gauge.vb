@@ -92,11 +92,11 @@ Public Class gauge
 
                     ' Sin gives x and minus cos gives y because screen y grows downward. The
                     ' needle runs from radius LINE_ST out to radius len around the centre.
-                    axPos = CInt(SETT_GAUGE_start_x(i) + Math.Sin(GAI) * SETT_GAUGE_LINE_ST(i))
-                    ayPos = CInt(SETT_GAUGE_start_y(i) - Math.Cos(GAI) * SETT_GAUGE_LINE_ST(i))
+                    axPos = SETT_GAUGE_start_x(i) + Math.Sin(GAI) * SETT_GAUGE_LINE_ST(i)
+                    ayPos = SETT_GAUGE_start_y(i) - Math.Cos(GAI) * SETT_GAUGE_LINE_ST(i)
 
-                    bxPos = CInt(SETT_GAUGE_start_x(i) + Math.Sin(GAI) * SETT_GAUGE_len(i))
-                    byPos = CInt(SETT_GAUGE_start_y(i) - Math.Cos(GAI) * SETT_GAUGE_len(i))
+                    bxPos = SETT_GAUGE_start_x(i) + Math.Sin(GAI) * SETT_GAUGE_len(i)
+                    byPos = SETT_GAUGE_start_y(i) - Math.Cos(GAI) * SETT_GAUGE_len(i)
 
                     Dim c As System.Drawing.Color
                     c = System.Drawing.Color.FromArgb(SETT_GAUGE_COLOR_R(i), SETT_GAUGE_COLOR_G(i), SETT_GAUGE_COLOR_B(i))
@@ -113,9 +113,9 @@ Public Class gauge
                         Dim ly As Integer
 
                         lw = SETT_GAUGE_gul_gi(i)
-                        lh = CInt((GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i)))
-                        lx = CInt(SETT_GAUGE_start_x(i))
-                        ly = CInt(SETT_GAUGE_start_y(i))
+                        lh = (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i))
+                        lx = SETT_GAUGE_start_x(i)
+                        ly = SETT_GAUGE_start_y(i)
 
                         Dim c As System.Drawing.Color
                         Dim brush As System.Drawing.SolidBrush
@@ -138,9 +138,9 @@ Public Class gauge
                         lw = SETT_GAUGE_gul_gi(i)
                         ' Mode 4 grows upward with its bottom edge fixed at start_y. With len 100,
                         ' min 0, max 200 and value 50, the bar is 25 pixels tall.
-                        ly = CInt(SETT_GAUGE_start_y(i) - (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i)))
-                        lx = CInt(SETT_GAUGE_start_x(i))
-                        lh = CInt((GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i)))
+                        ly = SETT_GAUGE_start_y(i) - (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i))
+                        lx = SETT_GAUGE_start_x(i)
+                        lh = (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i))
 
                         Dim c As System.Drawing.Color
                         Dim brush As System.Drawing.SolidBrush
@@ -158,8 +158,8 @@ Public Class gauge
                         Dim ly As Integer
 
                         lw = SETT_GAUGE_gul_gi(i)
-                        ly = CInt(SETT_GAUGE_start_y(i) - (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i)))
-                        lx = CInt(SETT_GAUGE_start_x(i))
+                        ly = SETT_GAUGE_start_y(i) - (GAI * SETT_GAUGE_len(i)) / (SETT_GAUGE_max_value(i) - SETT_GAUGE_min_value(i))
+                        lx = SETT_GAUGE_start_x(i)
                         ' Mode 5 draws a 20 pixel marker whose top rises with the value. This
                         ' height is not scaled by the fit.
                         lh = 20
@@ -229,7 +229,7 @@ Public Class gauge
             If Val(letx) > Screen.PrimaryScreen.WorkingArea.Width Then '//右位置
                 Me.Left = 0
             Else
-                Me.Left = CInt(Val(letx))
+                Me.Left = Val(letx)
             End If
 
             letx = ts.ReadLine
@@ -237,7 +237,7 @@ Public Class gauge
             If Val(letx) > Screen.PrimaryScreen.WorkingArea.Height Then  '//右位置
                 Me.Top = 0
             Else
-                Me.Top = CInt(Val(letx))
+                Me.Top = Val(letx)
             End If
 
 
@@ -247,13 +247,13 @@ Public Class gauge
 
             letx = ts.ReadLine
             letx = ts.ReadLine
-            Me.Width = CInt(Val(letx))
-            PictureBox1.Width = CInt(Val(letx))
+            Me.Width = Val(letx)
+            PictureBox1.Width = Val(letx)
 
             letx = ts.ReadLine
             letx = ts.ReadLine
-            Me.Height = CInt(Val(letx))
-            PictureBox1.Height = CInt(Val(letx))
+            Me.Height = Val(letx)
+            PictureBox1.Height = Val(letx)
 
 
             letx = ts.ReadLine
@@ -268,8 +268,8 @@ Public Class gauge
             ' edge that was reset to 0 for being off screen. XX and YY must be taken before the
             ' resize. A 320x240 skin on a 640x480 screen gives 2 and 2.
             If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
-                XX = CDbl(Screen.PrimaryScreen.Bounds.Width / Me.Width)
-                YY = CDbl(Screen.PrimaryScreen.Bounds.Height / Me.Height)
+                XX = Screen.PrimaryScreen.Bounds.Width / Me.Width
+                YY = Screen.PrimaryScreen.Bounds.Height / Me.Height
                 Me.Width = Screen.PrimaryScreen.Bounds.Width
                 PictureBox1.Width = Screen.PrimaryScreen.Bounds.Width
                 Me.Height = Screen.PrimaryScreen.Bounds.Height
@@ -307,11 +307,11 @@ Public Class gauge
                 letx = ts.ReadLine
                 '//可視
                 letx = ts.ReadLine
-                TXT_VISIBLE(i) = CSByte(Val(letx))
+                TXT_VISIBLE(i) = Val(letx)
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                TXT_LEFT_POSI(i) = CInt(Val(letx))
+                TXT_LEFT_POSI(i) = Val(letx)
 
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     ' Integer times Double rounds back to the nearest whole pixel on assignment.
@@ -322,7 +322,7 @@ Public Class gauge
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                TXT_TOP_POSI(i) = CInt(Val(letx))
+                TXT_TOP_POSI(i) = Val(letx)
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     TXT_TOP_POSI(i) = TXT_TOP_POSI(i) * YY
                 End If
@@ -333,7 +333,7 @@ Public Class gauge
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                TXT_PONT_SIZE(i) = CInt(Val(letx))
+                TXT_PONT_SIZE(i) = Val(letx)
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     ' Font size scales by XX only.
                     TXT_PONT_SIZE(i) = TXT_PONT_SIZE(i) * XX
@@ -342,9 +342,9 @@ Public Class gauge
                 letx = ts.ReadLine
                 ' Each colour is one label line followed by R, G and B lines. FromArgb throws if any
                 ' of them is outside 0 to 255.
-                TXT_PONT_R(i) = CInt(Val(ts.ReadLine))
-                TXT_PONT_G(i) = CInt(Val(ts.ReadLine))
-                TXT_PONT_B(i) = CInt(Val(ts.ReadLine))
+                TXT_PONT_R(i) = Val(ts.ReadLine)
+                TXT_PONT_G(i) = Val(ts.ReadLine)
+                TXT_PONT_B(i) = Val(ts.ReadLine)
 
                 '//名前
                 letx = ts.ReadLine
@@ -352,7 +352,7 @@ Public Class gauge
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                SETT_GAUGE_VISIBLE(i) = CLng(Val(letx))
+                SETT_GAUGE_VISIBLE(i) = Val(letx)
                 letx = ts.ReadLine
                 letx = ts.ReadLine
 
@@ -362,10 +362,10 @@ Public Class gauge
                 ' The mode line is split on spaces. Mode 6 expects "6 start end".
                 sp_s = letx.Split(delimStr.ToCharArray())
 
-                SETT_GAUGE_mode(i) = CLng(Val(sp_s(0)))
+                SETT_GAUGE_mode(i) = Val(sp_s(0))
                 If SETT_GAUGE_mode(i) = 6 Then
-                    SETT_GAUGE_mode_start(i) = CLng(Val(sp_s(1)))
-                    SETT_GAUGE_mode_end(i) = CLng(Val(sp_s(2)))
+                    SETT_GAUGE_mode_start(i) = Val(sp_s(1))
+                    SETT_GAUGE_mode_end(i) = Val(sp_s(2))
                 End If
 
 
@@ -377,13 +377,13 @@ Public Class gauge
                 SETT_GAUGE_min_value(i) = Val(letx)
 
                 letx = ts.ReadLine
-                SETT_GAUGE_COLOR_R(i) = CInt(Val(ts.ReadLine))
-                SETT_GAUGE_COLOR_G(i) = CInt(Val(ts.ReadLine))
-                SETT_GAUGE_COLOR_B(i) = CInt(Val(ts.ReadLine))
+                SETT_GAUGE_COLOR_R(i) = Val(ts.ReadLine)
+                SETT_GAUGE_COLOR_G(i) = Val(ts.ReadLine)
+                SETT_GAUGE_COLOR_B(i) = Val(ts.ReadLine)
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                SETT_GAUGE_gul_gi(i) = CInt(Val(letx))
+                SETT_GAUGE_gul_gi(i) = Val(letx)
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     SETT_GAUGE_gul_gi(i) = SETT_GAUGE_gul_gi(i) * XX
                 End If
@@ -397,14 +397,14 @@ Public Class gauge
                 delimStrs = " "
                 sp_ss = letx.Split(delimStrs.ToCharArray())
 
-                SETT_GAUGE_len(i) = CLng(Val(sp_ss(0)))
+                SETT_GAUGE_len(i) = Val(sp_ss(0))
 
                 SETT_GAUGE_LINE_ST(i) = 0
                 ' A length of 999 marks the three-number form "999 start length", which gives the
                 ' needle an inner radius. Otherwise the needle starts at the centre.
                 If SETT_GAUGE_len(i) = 999 Then
-                    SETT_GAUGE_LINE_ST(i) = CInt(Val(sp_ss(1)))
-                    SETT_GAUGE_len(i) = CLng(Val(sp_ss(2)))
+                    SETT_GAUGE_LINE_ST(i) = Val(sp_ss(1))
+                    SETT_GAUGE_len(i) = Val(sp_ss(2))
                 End If
 
 
@@ -417,14 +417,14 @@ Public Class gauge
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                SETT_GAUGE_start_x(i) = CLng(Val(letx))
+                SETT_GAUGE_start_x(i) = Val(letx)
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     SETT_GAUGE_start_x(i) = SETT_GAUGE_start_x(i) * XX
                 End If
 
                 letx = ts.ReadLine
                 letx = ts.ReadLine
-                SETT_GAUGE_start_y(i) = CLng(Val(letx))
+                SETT_GAUGE_start_y(i) = Val(letx)
                 If SKIN_MONI_FIT = 1 And Me.Left = 0 Then
                     SETT_GAUGE_start_y(i) = SETT_GAUGE_start_y(i) * YY
                 End If
