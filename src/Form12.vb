@@ -156,7 +156,6 @@ Public Class Form12
     ''' other than 0-9 or upper-case A-F leaves no letter.
     ''' </summary>
     Public Function DTC_CODE_ERRIN_TXT_TO_STR(ByVal ss As String) As String
-        Dim ret1 As String
         Dim ret2 As String
 
         Dim temp_str As String
@@ -222,8 +221,7 @@ Public Class Form12
         ret2 = ret2 + Strings.Left(temp_str, 1)
         temp_str = Mid(temp_str, 2)
 
-        ret1 = ret2
-        Return (ret1)
+        Return ret2
     End Function
     Function dtc_file_search(ByVal stc_code As String) As String
         Dim reta1 As String

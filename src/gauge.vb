@@ -178,10 +178,6 @@ Public Class gauge
             If TXT_VISIBLE(i) = 1 Then
                 Dim p As System.Drawing.Font
                 Dim brush As System.Drawing.SolidBrush
-                Dim n As String
-
-
-                n = TXT_GAUGE(i)
 
                 ' The skin's font is used only when XP_PLAFORM = 1. Otherwise Tahoma is used at
                 ' the skin's size.
@@ -195,12 +191,7 @@ Public Class gauge
                 color = System.Drawing.Color.FromArgb(TXT_PONT_R(i), TXT_PONT_G(i), TXT_PONT_B(i))
                 brush = New System.Drawing.SolidBrush(color)  '//ブラシを作成
 
-                Dim CPX As Single
-                Dim CPY As Single
-
-                CPX = TXT_LEFT_POSI(i)
-                CPY = TXT_TOP_POSI(i)
-                e.Graphics.DrawString(n, p, brush, CPX, CPY)  '//指定位置に文字列を描画
+                e.Graphics.DrawString(TXT_GAUGE(i), p, brush, TXT_LEFT_POSI(i), TXT_TOP_POSI(i))  '//指定位置に文字列を描画
                 p.Dispose()
                 brush.Dispose()
             End If
@@ -357,10 +348,8 @@ Public Class gauge
                 letx = ts.ReadLine
 
                 Dim sp_s() As String
-                Dim delimStr As [String]
-                delimStr = " "
                 ' The mode line is split on spaces. Mode 6 expects "6 start end".
-                sp_s = letx.Split(delimStr.ToCharArray())
+                sp_s = letx.Split(" "c)
 
                 SETT_GAUGE_mode(i) = Val(sp_s(0))
                 If SETT_GAUGE_mode(i) = 6 Then
@@ -393,9 +382,7 @@ Public Class gauge
 
 
                 Dim sp_ss() As String
-                Dim delimStrs As [String]
-                delimStrs = " "
-                sp_ss = letx.Split(delimStrs.ToCharArray())
+                sp_ss = letx.Split(" "c)
 
                 SETT_GAUGE_len(i) = Val(sp_ss(0))
 

@@ -166,7 +166,6 @@ Module sett
         FILE_SAVE_NAME = "free_obd_config.ini"
         ' False overwrites the whole file. Its line order must stay in step with FILE_CONFIG_LOAD.
         myWrite = New IO.StreamWriter(CUR_PATH & FILE_SAVE_NAME, False, System.Text.Encoding.Unicode)
-        Write_Buffer = "test"
         '환경 설정 파일 저장 시작
         myWrite.WriteLine("환경 설정 파일 저장 시작")
         '가솔린 분사시간 사용 연비 보정값 =
