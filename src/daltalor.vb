@@ -165,7 +165,7 @@ Module daltalor
     ''' Clears the daily totals, but not pre_YUN_BI_TIME, so the next tick counts normally.
     ''' </summary>
     Public Sub YUN_BI_RESET()
-        Dim i As Object
+        Dim i As Integer
         MAX_SPEED = 0
         CAR_JU_HANG_GU_RI = 0
         CAR_YUL_YO_SO_BI = 0

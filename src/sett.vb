@@ -51,7 +51,7 @@ Module sett
 
     Public Sub FILE_CONFIG_LOAD()
         '환경설정 파일 로딩
-        Dim j As Object
+        Dim j As Integer
         Dim FILE_SAVE_NAME As String
         Dim myRead As IO.StreamReader
         Dim Read_Buffer As String
@@ -155,7 +155,7 @@ Module sett
     Public Sub FILE_CONFIG_SAVE()
         Dim myWrite As IO.StreamWriter
         Dim FILE_SAVE_NAME As String
-        Dim j As Object
+        Dim j As Integer
         Dim Write_Buffer As String
 
         ' Saving is skipped while this flag is 1.
