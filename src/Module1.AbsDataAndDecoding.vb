@@ -25,7 +25,7 @@ Partial Module Module1
         ' The parser takes the value from the last two hex digits, so padding in front does not
         ' change it.
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         ' LABEL_COLOR is set by the call above and must be read after it; 2 marks an unavailable
         ' or emulated reading.
         MY_CHECK_COLOR(141) = LABEL_COLOR
@@ -41,7 +41,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(142) = LABEL_COLOR
         MY_CHECK_TXT(142) = "ABS 앞좌측 휠 속도센서 = " & Format(ABS_VAL, "#0") & " km/h"
         SERIAL_COMM_MAIN_FUNC_2(&HA1, Format(ABS_VAL, "#0"))
@@ -51,7 +51,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(143) = LABEL_COLOR
         MY_CHECK_TXT(143) = "ABS 앞우측 휠 속도센서 = " & Format(ABS_VAL, "#0") & " km/h"
         SERIAL_COMM_MAIN_FUNC_2(&HA2, Format(ABS_VAL, "#0"))
@@ -61,7 +61,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(144) = LABEL_COLOR
         MY_CHECK_TXT(144) = "ABS 뒤좌측 휠 속도센서 = " & Format(ABS_VAL, "#0") & " km/h"
         SERIAL_COMM_MAIN_FUNC_2(&HA3, Format(ABS_VAL, "#0"))
@@ -71,7 +71,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(145) = LABEL_COLOR
         MY_CHECK_TXT(145) = "ABS 뒤우측 휠 속도센서 = " & Format(ABS_VAL, "#0") & " km/h"
         SERIAL_COMM_MAIN_FUNC_2(&HA4, Format(ABS_VAL, "#0"))
@@ -83,7 +83,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(146) = LABEL_COLOR
         ' Raw byte scaled to 0-16 V: 192 gives 12.0 V.
         MY_CHECK_TXT(146) = "ABS 밧데리 전압 = " & Format(ABS_VAL * 16 / 255, "#0.0") & " V"
@@ -93,7 +93,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(147) = LABEL_COLOR
         MY_CHECK_TXT(147) = "ABS 핸들 조향각 센서 = " & Format(ABS_VAL, "#0") & " 도"
         SERIAL_COMM_MAIN_FUNC_2(&HA6, Format(ABS_VAL, "#0"))
@@ -102,7 +102,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(148) = LABEL_COLOR
         MY_CHECK_TXT(148) = "ABS 가속도센서 횡가속도 = " & Format(ABS_VAL, "#0") & " G"
         SERIAL_COMM_MAIN_FUNC_2(&HA7, Format(ABS_VAL, "#0"))
@@ -111,7 +111,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(149) = LABEL_COLOR
         MY_CHECK_TXT(149) = "ABS 가속도센서 회전속도= " & Format(ABS_VAL, "#0") & " 도/s"
         SERIAL_COMM_MAIN_FUNC_2(&HA8, Format(ABS_VAL, "#0"))
@@ -120,7 +120,7 @@ Partial Module Module1
         ABS_LEN = 1
         LOOP_IN_BUFF = Left(ABS_BUFF, ABS_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        ABS_VAL = SERIAL_COMM_MAIN_FUNC_4(ABS_LEN)
+        ABS_VAL = IN_DATA_VALUE_READ(ABS_LEN)
         MY_CHECK_COLOR(150) = LABEL_COLOR
         MY_CHECK_TXT(150) = "ABS 오일 압력센서= " & Format(ABS_VAL, "#0") & " bar"
         SERIAL_COMM_MAIN_FUNC_2(&HA9, Format(ABS_VAL, "#0"))
@@ -134,7 +134,7 @@ Partial Module Module1
 
     End Sub
 
-    Public Function SERIAL_COMM_MAIN_FUNC_4(ByRef lenn As Short) As Long
+    Public Function IN_DATA_VALUE_READ(ByRef lenn As Short) As Long
 
         Dim DD As Long
 
@@ -144,11 +144,11 @@ Partial Module Module1
             IN_DATA_CHECK_ERR = 0
             ERR_REPEAT1 = 0
             LABEL_COLOR = 2
-            If lenn = 4 Then EMUL_MODE_FLAG1 = EMUL_MODE_FLAG1 + 1
-            If lenn = 1 Then DD = EMUL_MODE_FLAG1 Mod 256
-            If lenn = 2 Then DD = EMUL_MODE_FLAG1 Mod 65536
+            If lenn = 4 Then EMUL_MODE_COUNT = EMUL_MODE_COUNT + 1
+            If lenn = 1 Then DD = EMUL_MODE_COUNT Mod 256
+            If lenn = 2 Then DD = EMUL_MODE_COUNT Mod 65536
 
-            GoTo AAAA
+            GoTo set_result
         End If
 
         DD = in_str_num_chang(LOOP_IN_BUFF, lenn)
@@ -173,8 +173,8 @@ Partial Module Module1
         ' zero.
         If lenn = 1 And DD = -1 Then DD = 0
         If lenn = 2 And DD = -1 Then DD = 0
-AAAA:
-        SERIAL_COMM_MAIN_FUNC_4 = DD
+set_result:
+        IN_DATA_VALUE_READ = DD
         ' Outside emulation this function never clears IN_DATA_CHECK_ERR, so once it is set
         ' ERR_REPEAT1 is not reset here.
         If IN_DATA_CHECK_ERR = 0 Then ERR_REPEAT1 = 0
@@ -216,7 +216,7 @@ AAAA:
             If XP_PLAFORM <> 1 Then If Len(ret_buff) <> 4 Then IN_DATA_CHECK_ERR = 1
 
             in_str_num_chang = cnt
-            GoTo PTT1
+            GoTo parse_end
         End If
 
         dd = Mid(ret_buff, Len(ret_buff) - 1)
@@ -230,7 +230,7 @@ AAAA:
             If XP_PLAFORM <> 1 Then If Len(ret_buff) <> 4 Then IN_DATA_CHECK_ERR = 1
 
             in_str_num_chang = bb2
-            GoTo PTT1
+            GoTo parse_end
         End If
 
         dd = Mid(ret_buff, Len(ret_buff) - 1)
@@ -250,7 +250,7 @@ AAAA:
         bb4 = bb4 * &H1000000 + bb3
         in_str_num_chang = bb4
         If XP_PLAFORM <> 1 Then If Len(ret_buff) <> 4 Then IN_DATA_CHECK_ERR = 1
-PTT1:
+parse_end:
     End Function
 
     ''' <summary>

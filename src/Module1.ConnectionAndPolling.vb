@@ -244,7 +244,7 @@ Partial Module Module1
             LOOP_SEQ_NUM = 12
             LOOP_SEQ_FLAG = 0
             LOOP_IN_BUFF = ""
-            MAIN_TITLE_COUNT = 0
+            REPLY_WAIT_COUNT = 0
             LOOP_SEQ_COU = 0
             Exit Sub
         End If
@@ -284,10 +284,10 @@ loop_start:
             If pp = 9 Then
                 MY_LABEL_TXT(1) = HEAD_STRING & " (" & Form1.SerialPort1.PortName & "에 통신연결)  (.........0)"
             End If
-            ' Type 0 adapters use the block requests at ww100. All other types poll one mode-01
-            ' item at a time below.
+            ' Type 0 adapters use the block requests at block_poll. All other types poll one
+            ' mode-01 item at a time below.
             If ELM323_COM = 0 Then
-                GoTo ww100
+                GoTo block_poll
             End If
             ' This is the request/reply handshake shared by every item. LOOP_SEQ_FLAG 0 means the
             ' next enabled item sends its request and returns. LOOP_SEQ_FLAG 1 means a request is
@@ -298,12 +298,12 @@ loop_start:
                 ' A reply counts as complete only when the last character of the buffer is the ">"
                 ' prompt. Emulation mode skips this wait and parses whatever has arrived.
                 If EMUL_MODE_FLAG <> 1 AndAlso Mid(LOOP_IN_BUFF, Len(LOOP_IN_BUFF)) <> ">" Then
-                    MAIN_TITLE_COUNT = MAIN_TITLE_COUNT + 1
+                    REPLY_WAIT_COUNT = REPLY_WAIT_COUNT + 1
                     ' And binds tighter than Or, so this condition is four separate cases. The
                     ' number of calls allowed without a prompt depends on the link and on
                     ' DTC_detect_code_03_flag. Wired allows 100, or 1000 when the flag is not 0.
                     ' Bluetooth allows 1000, or 2000 when the flag is not 0.
-                    If MAIN_TITLE_COUNT > 100 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag = 0 Or MAIN_TITLE_COUNT > 1000 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag <> 0 Or MAIN_TITLE_COUNT > 1000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag = 0 Or MAIN_TITLE_COUNT > 2000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag <> 0 Then
+                    If REPLY_WAIT_COUNT > 100 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag = 0 Or REPLY_WAIT_COUNT > 1000 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag <> 0 Or REPLY_WAIT_COUNT > 1000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag = 0 Or REPLY_WAIT_COUNT > 2000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag <> 0 Then
                         ERR_REPEAT += 1
                         ' More than five timeouts in a row close the port and restart detection
                         ' from stage 0. ERR_REPEAT is reset on every complete reply, so only
@@ -317,7 +317,7 @@ loop_start:
                         ' On a retry, late bytes are read and thrown away so they cannot join the
                         ' next reply. Setting the flag to 0 makes the same item send its request
                         ' again, because LOOP_SEQ_COU is left unchanged.
-                        MAIN_TITLE_COUNT = 0
+                        REPLY_WAIT_COUNT = 0
                         LOOP_IN_BUFF = Form1.SerialPort1.ReadExisting()
                         LOOP_IN_BUFF = ""
                         LOOP_SEQ_FLAG = 0
@@ -326,7 +326,7 @@ loop_start:
                 Else
                     ' A complete reply clears both counters. The call limit therefore applies to
                     ' one request, and the repeat limit applies to consecutive timeouts.
-                    MAIN_TITLE_COUNT = 0
+                    REPLY_WAIT_COUNT = 0
                     ERR_REPEAT = 0
                 End If
             End If
@@ -347,7 +347,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(4)
+                            kk = IN_DATA_VALUE_READ(4)
                             ' When IN_DATA_CHECK_ERR is 1 after the call, ERR_CHECK takes over and
                             ' the same item is requested again.
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
@@ -367,7 +367,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(1) = LABEL_COLOR
                             ' This is load as a percentage of 255: kk = 128 gives 50.2%.
@@ -388,7 +388,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(2) = LABEL_COLOR
                             ' The value has an offset of 40: kk = 130 shows 90, and kk = 0 shows
@@ -412,7 +412,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(3) = LABEL_COLOR
                             ' Each step is 0.7812% around 128: kk = 128 gives 0.0%, 0 gives
@@ -434,7 +434,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(4) = LABEL_COLOR
                             MY_CHECK_TXT(4) = "긴 연료공기혼합비율 1=" & Format(0.7812 * (kk - 128), "0.0") & "%"
@@ -454,7 +454,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(5) = LABEL_COLOR
                             MY_CHECK_TXT(5) = "짧은 연료공기혼합비율2=" & Format(0.7812 * (kk - 128), "0.0") & "%"
@@ -474,7 +474,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(6) = LABEL_COLOR
                             MY_CHECK_TXT(6) = "긴 연료공기혼합비율 2=" & Format(0.7812 * (kk - 128), "0.0") & "%"
@@ -494,7 +494,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(7) = LABEL_COLOR
                             MY_CHECK_TXT(7) = "가솔린 연료 압력 = " & kk * 3 & " kPa (gauge)"
@@ -514,7 +514,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(8) = LABEL_COLOR
                             MY_CHECK_TXT(8) = "MAP 매니폴드 압력(흡기압)=" & kk & " kPa"
@@ -547,7 +547,7 @@ loop_start:
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
                             Dim s1 As String
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             ' kk/4 gives rpm: kk = 3200 shows 800 rpm.
                             car_rpm = kk / 4
@@ -578,7 +578,7 @@ loop_start:
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
                             Dim s2 As String
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             car_speed = kk
                             MY_CHECK_COLOR(10) = LABEL_COLOR
@@ -606,7 +606,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(11) = LABEL_COLOR
                             ' Each step is half a degree, with a -64 offset: kk = 128 gives 0, and
@@ -630,7 +630,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(12) = LABEL_COLOR
                             MY_CHECK_TXT(12) = "흡입공기온도(흡기온도) = " & kk - 40 & "°c"
@@ -652,7 +652,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(13) = LABEL_COLOR
                             MY_CHECK_TXT(13) = "MAF (흡입공기량센서) = " & kk / 100 & " g/s"
@@ -674,7 +674,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(14) = LABEL_COLOR
                             MY_CHECK_TXT(14) = "쓰로틀 위치(엑셀 위치) = " & Format(kk * 100 / 255, "#0.0") & " %"
@@ -694,7 +694,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(15) = LABEL_COLOR
                             ' Each step is 5 mV: kk = 180 gives 0.9 V.
@@ -715,7 +715,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(16) = LABEL_COLOR
                             MY_CHECK_TXT(16) = "산소센서전압(뱅크1,센서2)=" & kk * 0.005 & "V"
@@ -735,7 +735,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(17) = LABEL_COLOR
                             MY_CHECK_TXT(17) = "산소센서전압(뱅크2,센서1)=" & kk * 0.005 & "V"
@@ -755,7 +755,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(18) = LABEL_COLOR
                             MY_CHECK_TXT(18) = "산소센서전압(뱅크2,센서2)=" & kk * 0.005 & "V"
@@ -785,7 +785,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(21) = LABEL_COLOR
                             MY_CHECK_TXT(21) = "가솔린 연료레일압력= " & kk * 0.079 & " kPa"
@@ -805,7 +805,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(22) = LABEL_COLOR
                             MY_CHECK_TXT(22) = "디젤 연료레일압력= " & kk * 10 & " kPa"
@@ -825,7 +825,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(23) = LABEL_COLOR
                             MY_CHECK_TXT(23) = "연료 레벨(연료남은양) = " & Format((100 * kk) / 255, "0.0") & "%"
@@ -845,7 +845,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(24) = LABEL_COLOR
                             ' This converts millivolts to volts: kk = 14200 gives 14.20 V.
@@ -869,7 +869,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(25) = LABEL_COLOR
                             MY_CHECK_TXT(25) = "절대값 엔진부하량 = " & (kk * 100) / 255 & " %"
@@ -889,7 +889,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(26) = LABEL_COLOR
                             MY_CHECK_TXT(26) = "LPi 레일 연료온도 = " & (kk - 40) & " 도"
@@ -909,7 +909,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(27) = LABEL_COLOR
                             MY_CHECK_TXT(27) = "LPi 연료 레일압력 = " & kk / 2000 & " bar"
@@ -929,7 +929,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(28) = LABEL_COLOR
                             MY_CHECK_TXT(28) = "LPi 연료 펌프 구동율= " & Format(kk * 100 / 255, "#0.0") & " %"
@@ -950,7 +950,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(29) = LABEL_COLOR
                             MY_CHECK_TXT(29) = "엔진오일 온도= " & kk - 40 & "도"
@@ -975,7 +975,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(30) = LABEL_COLOR
                             MY_CHECK_TXT(30) = "가솔린 인젝션분사시간=" & kk / 10 & "msec"
@@ -998,7 +998,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(31) = LABEL_COLOR
                             MY_CHECK_TXT(31) = "가솔린 ISC 공회전 밸브= " & Format(kk * 100 / 255, "#0.0") & " %"
@@ -1018,7 +1018,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(32) = LABEL_COLOR
                             MY_CHECK_TXT(32) = "디젤 연료 인젝션 분사량 = " & kk / 100 & " mcc"
@@ -1041,7 +1041,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(33) = LABEL_COLOR
                             MY_CHECK_TXT(33) = "디젤 인젝션 구동 전압 = " & kk / 10 & " V"
@@ -1061,7 +1061,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(34) = LABEL_COLOR
                             MY_CHECK_TXT(34) = "터보 부스트압력 = " & Format(kk / 50, "#0.0") & " bar"
@@ -1083,7 +1083,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(35) = LABEL_COLOR
                             MY_CHECK_TXT(35) = "가솔린 점화각도 CH1 = " & kk / 2 - 64 & " °"
@@ -1103,7 +1103,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(36) = LABEL_COLOR
                             MY_CHECK_TXT(36) = "가솔린 점화각도 CH2 = " & kk / 2 - 64 & " °"
@@ -1123,7 +1123,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(37) = LABEL_COLOR
                             MY_CHECK_TXT(37) = "가솔린 점화각도 CH3 = " & kk / 2 - 64 & " °"
@@ -1143,7 +1143,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(38) = LABEL_COLOR
                             MY_CHECK_TXT(38) = "가솔린 점화각도 CH4 = " & kk / 2 - 64 & " °"
@@ -1163,7 +1163,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(39) = LABEL_COLOR
                             MY_CHECK_TXT(39) = "가솔린 점화각도 CH5 = " & kk / 2 - 64 & " °"
@@ -1183,7 +1183,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(40) = LABEL_COLOR
                             MY_CHECK_TXT(40) = "가솔린 점화각도 CH6 = " & kk / 2 - 64 & " °"
@@ -1203,7 +1203,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(41) = LABEL_COLOR
                             MY_CHECK_TXT(41) = "가솔린 인젝션분사시간CH1=" & kk / 10 & "msec"
@@ -1223,7 +1223,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(42) = LABEL_COLOR
                             MY_CHECK_TXT(42) = "가솔린 인젝션분사시간CH2=" & kk / 10 & "msec"
@@ -1243,7 +1243,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(43) = LABEL_COLOR
                             MY_CHECK_TXT(43) = "가솔린 인젝션분사시간CH3=" & kk / 10 & "msec"
@@ -1263,7 +1263,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(44) = LABEL_COLOR
                             MY_CHECK_TXT(44) = "가솔린 인젝션분사시간CH4=" & kk / 10 & "msec"
@@ -1283,7 +1283,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(45) = LABEL_COLOR
                             MY_CHECK_TXT(45) = "가솔린 인젝션분사시간CH5=" & kk / 10 & "msec"
@@ -1303,7 +1303,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                            kk = IN_DATA_VALUE_READ(2)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(46) = LABEL_COLOR
                             MY_CHECK_TXT(46) = "가솔린 인젝션분사시간CH6=" & kk / 10 & "msec"
@@ -1323,7 +1323,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(47) = LABEL_COLOR
                             MY_CHECK_TXT(47) = "LPG 믹스 메인 듀티 = " & (kk * 100) / 255 & "%"
@@ -1343,7 +1343,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(48) = LABEL_COLOR
                             MY_CHECK_TXT(48) = "LPG 믹스 슬로우 듀티 = " & (kk * 100) / 255 & "%"
@@ -1363,7 +1363,7 @@ loop_start:
                             Exit Sub
                         End If
                         If LOOP_SEQ_FLAG = 1 Then
-                            kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                            kk = IN_DATA_VALUE_READ(1)
                             If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                             MY_CHECK_COLOR(49) = LABEL_COLOR
                             MY_CHECK_TXT(49) = "외부공기압력(대기압) = " & kk / 50 & "bar"
@@ -1384,7 +1384,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                        kk = IN_DATA_VALUE_READ(2)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(50) = LABEL_COLOR
                         ' kk = 32767 gives 0.00%, and kk = 0 gives -100.00%.
@@ -1405,7 +1405,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(51) = LABEL_COLOR
                         MY_CHECK_TXT(51) = "가솔린 증발가스 듀티=" & Format((kk * 100) / 255, "#0") & "%"
@@ -1425,7 +1425,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                        kk = IN_DATA_VALUE_READ(2)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(52) = LABEL_COLOR
                         MY_CHECK_TXT(52) = "가솔린 점화 제어시간 =" & Format(kk / 10, "#0.0") & "msec"
@@ -1445,7 +1445,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(53) = LABEL_COLOR
                         ' This maps 0 to 255 onto 60 to 156: kk = 0 gives 60.0, and kk = 255 gives
@@ -1467,7 +1467,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(54) = LABEL_COLOR
                         MY_CHECK_TXT(54) = "가솔린 CVVT 밸브듀티 =" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1487,7 +1487,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(55) = LABEL_COLOR
                         ' Each step is 5, less 50: kk = 10 gives 0, and kk = 20 gives 50.
@@ -1508,7 +1508,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(56) = LABEL_COLOR
                         MY_CHECK_TXT(56) = "EGR 엑추에이타듀티=" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1528,7 +1528,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(57) = LABEL_COLOR
                         MY_CHECK_TXT(57) = "EGR 위치센서 =" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1548,7 +1548,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(58) = LABEL_COLOR
                         MY_CHECK_TXT(58) = "디젤 연료 분사 각도 = " & Format(kk / 4, "#0.0") & "  °"
@@ -1568,7 +1568,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(59) = LABEL_COLOR
                         MY_CHECK_TXT(59) = "디젤 연료 분사량 = " & Format(((kk * 100) / 255), "#0.0") & " mm^3"
@@ -1591,7 +1591,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(60) = LABEL_COLOR
                         MY_CHECK_TXT(60) = "디젤 연료압력조절기(레일)= " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1611,7 +1611,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(61) = LABEL_COLOR
                         MY_CHECK_TXT(61) = "디젤 연료압력조절기(펌프)= " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1631,7 +1631,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(62) = LABEL_COLOR
                         MY_CHECK_TXT(62) = "디젤 연료 온도센서 = " & kk - 40 & "도"
@@ -1651,7 +1651,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(63) = LABEL_COLOR
                         MY_CHECK_TXT(63) = "디젤 실린더당 흡입공기량=" & Format((kk * 3276) / 255, "#0") & "mg/h"
@@ -1671,7 +1671,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                        kk = IN_DATA_VALUE_READ(2)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(64) = LABEL_COLOR
                         MY_CHECK_TXT(64) = "디젤 연료분사시간= " & Format(kk, "#0") & " usec"
@@ -1691,7 +1691,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(65) = LABEL_COLOR
                         MY_CHECK_TXT(65) = "디젤 VGT 엑추레이타듀티=" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1711,7 +1711,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(66) = LABEL_COLOR
                         MY_CHECK_TXT(66) = "디젤 가변 스월 엑추.듀티 =" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1731,7 +1731,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(67) = LABEL_COLOR
                         MY_CHECK_TXT(67) = "디젤 스로틀 플랩 엑추.듀티=" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1751,7 +1751,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(68) = LABEL_COLOR
                         MY_CHECK_TXT(68) = "디젤 산소 센서 전압 = " & Format((kk * 4.8) / 255, "#0.00") & " V"
@@ -1771,7 +1771,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(69) = LABEL_COLOR
                         MY_CHECK_TXT(69) = "디젤 공기 과잉율 = " & Format((kk / 4) - 32, "#0.0") & " %"
@@ -1791,7 +1791,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(70) = LABEL_COLOR
                         MY_CHECK_TXT(70) = "디젤 산소센서 온도 = " & Format((kk * 1200) / 255 + 100, "#0") & " 도"
@@ -1811,7 +1811,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(71) = LABEL_COLOR
                         MY_CHECK_TXT(71) = "디젤 산소센서 히터 듀티= " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1831,7 +1831,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(72) = LABEL_COLOR
                         MY_CHECK_TXT(72) = "디젤 엔진 부하 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1851,7 +1851,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(73) = LABEL_COLOR
                         MY_CHECK_TXT(73) = "엔진 토크 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -1871,7 +1871,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(74) = LABEL_COLOR
                         MY_CHECK_TXT(74) = "디젤 CPF(DPF)배기유량= " & Format((kk * 1999) / 255, "#0") & "m^3/h"
@@ -1891,7 +1891,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(75) = LABEL_COLOR
                         MY_CHECK_TXT(75) = "디젤 CPF(DPF)차압발생량 =" & Format((kk * 3.2) / 255, "#0.0") & "bar"
@@ -1911,7 +1911,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(76) = LABEL_COLOR
                         MY_CHECK_TXT(76) = "디젤 VGT 전단온도 = " & Format((kk * 1200) / 255 + 100, "#0") & " 도"
@@ -1931,7 +1931,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(77) = LABEL_COLOR
                         MY_CHECK_TXT(77) = "디젤 CPF(DPF)전단온도 = " & Format((kk * 1200) / 255 + 100, "#0") & " 도"
@@ -1951,7 +1951,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(78) = LABEL_COLOR
                         MY_CHECK_TXT(78) = "디젤 CPF(DPF)전단압력 = " & Format((kk * 32) / 255, "#0.0") & " bar"
@@ -1971,7 +1971,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(79) = LABEL_COLOR
                         MY_CHECK_TXT(79) = "디젤 DPF매연 축척비율 = " & Format((kk * 510) / 255, "#0.0") & "%"
@@ -1991,7 +1991,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(80) = LABEL_COLOR
                         MY_CHECK_TXT(80) = "디젤 DPF재생중 운행거리= " & Format((kk * 6528) / 255, "#0") & "km"
@@ -2011,7 +2011,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(81) = LABEL_COLOR
                         MY_CHECK_TXT(81) = "디젤 DPF재생후 운행거리=" & Format((kk * 64256) / 255, "#0") & "km"
@@ -2031,7 +2031,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(82) = LABEL_COLOR
                         MY_CHECK_TXT(82) = "디젤 DPF 매연 축적량 = " & Format((kk * 652) / 255, "#0") & " g"
@@ -2051,7 +2051,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(83) = LABEL_COLOR
                         MY_CHECK_TXT(83) = "디젤 DPF 요구 공기량 = " & Format((kk * 6528) / 255, "#0") & "mg/st"
@@ -2071,7 +2071,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(84) = LABEL_COLOR
                         MY_CHECK_TXT(84) = "디젤 DPF온도제어 설정값 = " & Format(kk - 40, "#0") & "도"
@@ -2091,7 +2091,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(85) = LABEL_COLOR
                         ' Each step is 325/127: kk = 127 gives 325, and kk = 254 gives 650.
@@ -2112,7 +2112,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(86) = LABEL_COLOR
                         MY_CHECK_TXT(86) = "디젤 DPF능동적 재생량= " & Format((kk * 325) / 127, "#0") & "mg/st"
@@ -2133,7 +2133,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(87) = LABEL_COLOR
                         MY_CHECK_TXT(87) = "디젤 DPF 매연 배출량= " & Format((kk * 325) / 127, "#0") & "mg/st"
@@ -2159,7 +2159,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(101) = LABEL_COLOR
                         MY_CHECK_TXT(101) = "미션 기어 위치 = " & kk
@@ -2182,7 +2182,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         ' Only values 0 to 5 set ff. Any other value leaves it empty.
                         ff = ""
@@ -2212,7 +2212,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(103) = LABEL_COLOR
                         MY_CHECK_TXT(103) = "미션 토크 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2232,7 +2232,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(104) = LABEL_COLOR
                         MY_CHECK_TXT(104) = "미션 댐퍼 클러치 듀티 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2256,7 +2256,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(2)
+                        kk = IN_DATA_VALUE_READ(2)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(105) = LABEL_COLOR
                         ' Each step is a quarter rpm, with a -512 offset: kk = 2048 gives 0 rpm,
@@ -2280,7 +2280,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(106) = LABEL_COLOR
                         MY_CHECK_TXT(106) = "미션 오일 온도 = " & kk - 40 & "도"
@@ -2303,7 +2303,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         ' Only values 0 to 6 set ff. Other values leave it empty.
                         ff = ""
@@ -2332,7 +2332,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(108) = LABEL_COLOR
                         MY_CHECK_TXT(108) = "미션 LR 솔레노이드 듀티 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2352,7 +2352,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(109) = LABEL_COLOR
                         MY_CHECK_TXT(109) = "미션 UD 솔레노이드 듀티 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2372,7 +2372,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(110) = LABEL_COLOR
                         MY_CHECK_TXT(110) = "미션 2ND 솔레노이드 듀티 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2392,7 +2392,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(111) = LABEL_COLOR
                         MY_CHECK_TXT(111) = "미션 OD 솔레노이드 듀티 =" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2412,7 +2412,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(112) = LABEL_COLOR
                         MY_CHECK_TXT(112) = "미션 RED 솔레노이드 듀티=" & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2432,7 +2432,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(113) = LABEL_COLOR
                         MY_CHECK_TXT(113) = "미션 압력조절 솔레노이드= " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2454,7 +2454,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(121) = LABEL_COLOR
                         ' Each step is half a degree, with a -40 offset: kk = 80 gives 0.0, and kk
@@ -2478,7 +2478,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(122) = LABEL_COLOR
                         MY_CHECK_TXT(122) = "공조기 외기온도센서 = " & Format((kk / 2) - 40, "#0.0") & " 도"
@@ -2500,7 +2500,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(123) = LABEL_COLOR
                         MY_CHECK_TXT(123) = "에어콘 증발기센서 = " & Format((kk / 2) - 40, "#0.0") & " 도"
@@ -2520,7 +2520,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(124) = LABEL_COLOR
                         MY_CHECK_TXT(124) = "공조기 습도센서 = " & Format(kk, "#0.0") & " %"
@@ -2542,7 +2542,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(125) = LABEL_COLOR
                         MY_CHECK_TXT(125) = "공조기 AQS센서 = " & Format((kk * 5) / 255, "#0.00") & " V"
@@ -2564,7 +2564,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(126) = LABEL_COLOR
                         MY_CHECK_TXT(126) = "공조기 일사량 센서 전압 = " & Format((kk * 5) / 255, "#0.00") & " V"
@@ -2585,7 +2585,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(127) = LABEL_COLOR
                         MY_CHECK_TXT(127) = "공조기 에어 믹스 스위치 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2605,7 +2605,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(128) = LABEL_COLOR
                         MY_CHECK_TXT(128) = "공조기 토출구 위치 센서 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2625,7 +2625,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(129) = LABEL_COLOR
                         MY_CHECK_TXT(129) = "공조기 공기 흡입 위치 = " & Format((kk * 100) / 255, "#0.0") & " %"
@@ -2645,7 +2645,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(130) = LABEL_COLOR
                         MY_CHECK_TXT(130) = "공조기 히터수온센서 = " & Format((kk / 2) - 40, "#0.0") & " 도"
@@ -2668,7 +2668,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(141) = LABEL_COLOR
                         MY_CHECK_TXT(141) = "ABS 메인 차속 센서 = " & Format(kk, "#0") & " km/h"
@@ -2695,7 +2695,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(142) = LABEL_COLOR
                         MY_CHECK_TXT(142) = "ABS 앞좌측 휠 속도센서 = " & Format(kk, "#0") & " km/h"
@@ -2719,7 +2719,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(143) = LABEL_COLOR
                         MY_CHECK_TXT(143) = "ABS 앞우측 휠 속도센서 = " & Format(kk, "#0") & " km/h"
@@ -2742,7 +2742,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(144) = LABEL_COLOR
                         MY_CHECK_TXT(144) = "ABS 뒤좌측 휠 속도센서 = " & Format(kk, "#0") & " km/h"
@@ -2766,7 +2766,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(145) = LABEL_COLOR
                         MY_CHECK_TXT(145) = "ABS 뒤우측 휠 속도센서 = " & Format(kk, "#0") & " km/h"
@@ -2795,7 +2795,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(146) = LABEL_COLOR
                         MY_CHECK_TXT(146) = "ABS 밧데리 전압 = " & Format((kk * 16) / 255, "#0.0") & " V"
@@ -2815,7 +2815,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(147) = LABEL_COLOR
                         MY_CHECK_TXT(147) = "ABS 핸들 조향각 센서 = " & Format(kk, "#0") & " 도"
@@ -2835,7 +2835,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(148) = LABEL_COLOR
                         MY_CHECK_TXT(148) = "ABS 가속도센서 횡가속도 = " & Format(kk, "#0") & " G"
@@ -2855,7 +2855,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(149) = LABEL_COLOR
                         MY_CHECK_TXT(149) = "ABS 가속도센서 회전속도= " & Format(kk, "#0") & " 도/s"
@@ -2875,7 +2875,7 @@ loop_start:
                         Exit Sub
                     End If
                     If LOOP_SEQ_FLAG = 1 Then
-                        kk = SERIAL_COMM_MAIN_FUNC_4(1)
+                        kk = IN_DATA_VALUE_READ(1)
                         If IN_DATA_CHECK_ERR = 1 Then GoTo ERR_CHECK
                         MY_CHECK_COLOR(150) = LABEL_COLOR
                         MY_CHECK_TXT(150) = "ABS 오일 압력센서= " & Format(kk, "#0") & " bar"
@@ -2895,7 +2895,7 @@ loop_start:
             ' Nothing in this method moves such a value on.
             GoTo EXIT_END
         End If
-loop1_error_sub:
+dtc_step:
         ' This is the fault-code step, reached once per cycle after the last item.
         ' DTC_detect_code_03_flag 3 sends 03 and passes the reply to DTC_CODE_DISP. Flag 4 sends
         ' 04 for DTC_CODE_CLR, and flag 8 sends 08 for DTC_CODE_CLR_HAK. Any other value skips
@@ -2983,15 +2983,15 @@ serial_post_out:
         Resume Next
 ' This is the block path for type 0 adapters. It sends one ATAL request per group whose mode is
 ' not 0, in this order: DISP_ECU_MODE, DISP_TCU_MODE, DISP_AUTO_AIR_MODE, DISP_ABS_MODE.
-ww100:
+block_poll:
         If LOOP_SEQ_FLAG = 1 Then
             LOOP_IN_BUFF = LOOP_IN_BUFF & Form1.SerialPort1.ReadExisting()
             ' On this path the prompt may appear anywhere in the buffer, unlike the last-character
             ' test on the per-item path. Emulation mode again skips the wait.
             If EMUL_MODE_FLAG <> 1 AndAlso InStr(1, LOOP_IN_BUFF, ">") = 0 Then
-                MAIN_TITLE_COUNT = MAIN_TITLE_COUNT + 1
+                REPLY_WAIT_COUNT = REPLY_WAIT_COUNT + 1
                 ' These are the same four call limits as on the per-item path.
-                If MAIN_TITLE_COUNT > 100 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag = 0 Or MAIN_TITLE_COUNT > 1000 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag <> 0 Or MAIN_TITLE_COUNT > 1000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag = 0 Or MAIN_TITLE_COUNT > 2000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag <> 0 Then
+                If REPLY_WAIT_COUNT > 100 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag = 0 Or REPLY_WAIT_COUNT > 1000 And BT_MODE_CHECK = 0 And DTC_detect_code_03_flag <> 0 Or REPLY_WAIT_COUNT > 1000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag = 0 Or REPLY_WAIT_COUNT > 2000 And BT_MODE_CHECK = 1 And DTC_detect_code_03_flag <> 0 Then
                     ERR_REPEAT = ERR_REPEAT + 1
                     ' Six timeouts in a row close the port and restart detection. The Exit Sub
                     ' below then ends the call.
@@ -3002,14 +3002,14 @@ ww100:
                     Else
                         ' After a timeout, this path keeps the buffer and the flag. It sends a
                         ' bare carriage return and goes on waiting for the same reply.
-                        MAIN_TITLE_COUNT = 0
+                        REPLY_WAIT_COUNT = 0
                         Form1.SerialPort1.Write(vbCr)
                         Exit Sub
                     End If
                 End If
                 Exit Sub
             Else
-                MAIN_TITLE_COUNT = 0
+                REPLY_WAIT_COUNT = 0
                 ERR_REPEAT = 0
             End If
         End If
@@ -3109,10 +3109,10 @@ ww100:
 
         ' After the fourth group, the cycle moves on to the fault-code step. Any other value here
         ' is already a 900-series step left from an earlier call, and it goes straight there.
-        If LOOP_SEQ_COU <> 4 Then GoTo loop1_error_sub
+        If LOOP_SEQ_COU <> 4 Then GoTo dtc_step
         LOOP_SEQ_COU = 900
 
-        GoTo loop1_error_sub
+        GoTo dtc_step
 
 
     End Sub

@@ -29,7 +29,7 @@ Partial Module Module1
         ' runs short. A truncated reply gives short or empty slices instead of an error here.
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         ' The first four bytes are a status field passed to COMM_ECU_STAT_DISP. They have no
         ' display slot and no gauge.
         RR = COMM_ECU_STAT_DISP(RR)
@@ -39,7 +39,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(1) = LABEL_COLOR
         ' One byte as a percentage of 255: 0 gives 0.0%, 128 gives 50.2%, 255 gives 100.0%. The
         ' display is rounded to one decimal; the stored value is not.
@@ -51,7 +51,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
 
         MY_CHECK_COLOR(2) = LABEL_COLOR
         ' Offset of 40 degrees: raw 0 is -40, raw 130 is 90, raw 255 is 215.
@@ -68,7 +68,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
 
         MY_CHECK_COLOR(3) = LABEL_COLOR
         ' 128 is the zero point. Raw 0 gives -100.0%, 128 gives 0.0%, 255 gives about 99.2%.
@@ -79,7 +79,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(4) = LABEL_COLOR
         MY_CHECK_TXT(4) = "긴 연료공기혼합비율 1=" & Format(0.7812 * (RR - 128), "0.0") & "%"
         SERIAL_COMM_MAIN_FUNC_2(3, 0.7812 * (RR - 128))
@@ -88,7 +88,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(5) = LABEL_COLOR
         MY_CHECK_TXT(5) = "짧은 연료공기혼합비율2=" & Format(0.7812 * (RR - 128), "0.0") & "%"
         SERIAL_COMM_MAIN_FUNC_2(4, 0.7812 * (RR - 128))
@@ -97,7 +97,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(6) = LABEL_COLOR
         MY_CHECK_TXT(6) = "긴 연료공기혼합비율 2=" & Format(0.7812 * (RR - 128), "0.0") & "%"
         SERIAL_COMM_MAIN_FUNC_2(5, 0.7812 * (RR - 128))
@@ -106,7 +106,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(7) = LABEL_COLOR
         ' Three kPa per count, so the range is 0 to 765 kPa.
         MY_CHECK_TXT(7) = "가솔린 연료 압력 = " & RR * 3 & " kPa (gauge)"
@@ -116,7 +116,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(8) = LABEL_COLOR
         MY_CHECK_TXT(8) = "MAP 매니폴드 압력(흡기압)=" & RR & " kPa"
         SERIAL_COMM_MAIN_FUNC_2(7, RR * 1)
@@ -143,7 +143,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         ' Two-byte field in quarter-rpm steps. "/" is floating division in VB, so fractions are
         ' kept. Example: 4001 gives 1000.25 rpm.
         daltalor.car_rpm = RR / 4
@@ -168,7 +168,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         daltalor.car_speed = RR
 
         MY_CHECK_COLOR(10) = LABEL_COLOR
@@ -188,7 +188,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(11) = LABEL_COLOR
         ' Half a degree per count with a 64-degree offset: 0 is -64, 128 is 0, 255 is 63.5.
         MY_CHECK_TXT(11) = "가솔린 불꽂 점화각도 = " & RR / 2 - 64 & " °"
@@ -200,7 +200,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(12) = LABEL_COLOR
         MY_CHECK_TXT(12) = "흡입공기온도(흡기온도) = " & RR - 40 & "°c"
         SERIAL_COMM_MAIN_FUNC_2(11, RR - 40)
@@ -214,7 +214,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(13) = LABEL_COLOR
         ' Two-byte field in hundredths: 3000 gives 30 g/s.
         MY_CHECK_TXT(13) = "MAF (흡입공기량센서) = " & RR / 100 & " g/s"
@@ -229,7 +229,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(14) = LABEL_COLOR
         MY_CHECK_TXT(14) = "쓰로틀 위치(엑셀 위치) = " & Format(RR * 100 / 255, "#0.0") & " %"
         ' This block stores the formatted text, already rounded to one decimal, not the raw
@@ -240,7 +240,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(15) = LABEL_COLOR
         ' 0.005 V per count: 180 gives 0.9 V. The top is 1.275 V.
         MY_CHECK_TXT(15) = "산소센서전압(뱅크1,센서1)=" & RR * 0.005 & "V"
@@ -250,7 +250,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(16) = LABEL_COLOR
         MY_CHECK_TXT(16) = "산소센서전압(뱅크1,센서2)=" & RR * 0.005 & "V"
         SERIAL_COMM_MAIN_FUNC_2(15, RR * 0.005)
@@ -259,7 +259,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(17) = LABEL_COLOR
         MY_CHECK_TXT(17) = "산소센서전압(뱅크2,센서1)=" & RR * 0.005 & "V"
         SERIAL_COMM_MAIN_FUNC_2(16, RR * 0.005)
@@ -268,7 +268,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(18) = LABEL_COLOR
         MY_CHECK_TXT(18) = "산소센서전압(뱅크2,센서2)=" & RR * 0.005 & "V"
         SERIAL_COMM_MAIN_FUNC_2(17, RR * 0.005)
@@ -277,7 +277,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         ' Display slots 19 and 20, and store indices 18 and 19, are not written by this routine.
         MY_CHECK_COLOR(21) = LABEL_COLOR
         ' 0.079 kPa per count on a two-byte field: 1000 gives 79 kPa.
@@ -288,7 +288,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(22) = LABEL_COLOR
         ' Ten kPa per count. A two-byte field reaches 655350 kPa.
         MY_CHECK_TXT(22) = "디젤 연료레일압력= " & RR * 10 & " kPa"
@@ -298,7 +298,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(23) = LABEL_COLOR
         MY_CHECK_TXT(23) = "연료 레벨(연료남은양) = " & Format(100 * RR / 255, "0.0") & "%"
         SERIAL_COMM_MAIN_FUNC_2(22, 100 * RR / 255)
@@ -307,7 +307,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(24) = LABEL_COLOR
         ' Millivolts: 14200 gives 14.20 V. The gauge format keeps two integer digits, so 9500
         ' shows as "09.50V".
@@ -322,7 +322,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(25) = LABEL_COLOR
         ' Unlike the one-byte loads, this is a two-byte field, so the same 100/255 scale can go
         ' well above 100%. Raw 510 gives 200%.
@@ -333,7 +333,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(29) = LABEL_COLOR
         MY_CHECK_TXT(29) = "엔진오일 온도= " & RR - 40 & "도"
         ' From here on, the display slot and the store index no longer differ by one. Here slot 29
@@ -348,7 +348,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(30) = LABEL_COLOR
         MY_CHECK_TXT(30) = "가솔린 인젝션분사시간=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(41, RR / 10)
@@ -364,7 +364,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(31) = LABEL_COLOR
         MY_CHECK_TXT(31) = "가솔린 ISC 공회전 밸브= " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(42, RR * 100 / 255)
@@ -373,7 +373,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(32) = LABEL_COLOR
         MY_CHECK_TXT(32) = "디젤 연료 인젝션 분사량 = " & RR / 100 & " mcc"
         SERIAL_COMM_MAIN_FUNC_2(43, RR / 100)
@@ -388,7 +388,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(33) = LABEL_COLOR
         MY_CHECK_TXT(33) = "디젤 인젝션 구동 전압 = " & RR / 10 & " V"
         SERIAL_COMM_MAIN_FUNC_2(44, RR / 10)
@@ -398,7 +398,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(34) = LABEL_COLOR
         ' Fiftieths of a bar: raw 50 gives 1.0 bar.
         MY_CHECK_TXT(34) = "터보 부스트압력 = " & Format(RR / 50, "#0.0") & " bar"
@@ -413,7 +413,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(47) = LABEL_COLOR
         MY_CHECK_TXT(47) = "LPG 믹스 메인 듀티 = " & (RR * 100 / 255) & "%"
         SERIAL_COMM_MAIN_FUNC_2(58, RR * 100 / 255)
@@ -423,7 +423,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(48) = LABEL_COLOR
         MY_CHECK_TXT(48) = "LPG 믹스 슬로우 듀티 = " & (RR * 100 / 255) & "%"
         SERIAL_COMM_MAIN_FUNC_2(59, RR * 100 / 255)
@@ -432,7 +432,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(49) = LABEL_COLOR
         MY_CHECK_TXT(49) = "외부공기압력(대기압) = " & (RR / 50) & "bar"
         SERIAL_COMM_MAIN_FUNC_2(60, RR / 50)
@@ -441,7 +441,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(50) = LABEL_COLOR
         ' 32767 is the zero point. Raw 0 gives -100.00%, 32767 gives 0.00%, 65535 gives 100.00%.
         MY_CHECK_TXT(50) = "가솔린 공연비학습=" & Format(((RR * 100 / 32767)) - 100, "#0.00") & "%"
@@ -452,7 +452,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(51) = LABEL_COLOR
         MY_CHECK_TXT(51) = "가솔린 증발가스 듀티=" & Format(RR * 100 / 255, "#0") & "%"
         SERIAL_COMM_MAIN_FUNC_2(62, Format(RR * 100 / 255, "#0"))
@@ -461,7 +461,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(52) = LABEL_COLOR
         MY_CHECK_TXT(52) = "가솔린 점화 제어시간 =" & Format(RR / 10, "#0.0") & "msec"
         SERIAL_COMM_MAIN_FUNC_2(63, Format(RR / 10, "#0.0"))
@@ -470,7 +470,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(53) = LABEL_COLOR
         ' Offset of 60 degrees over a 96-degree span: 0 gives 60, 255 gives 156.
         MY_CHECK_TXT(53) = "가솔린 캠샤프트 위치 =" & Format((RR * 96 / 255) + 60, "#0.0") & " 도"
@@ -481,7 +481,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(54) = LABEL_COLOR
         MY_CHECK_TXT(54) = "가솔린 CVVT 밸브듀티 =" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(65, Format(RR * 100 / 255, "#0.0"))
@@ -490,7 +490,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(35) = LABEL_COLOR
         MY_CHECK_TXT(35) = "가솔린 점화각도 CH1 = " & RR / 2 - 64 & " °"
         ' CH1 to CH6 pass store indexes 46 to 51, beside display slots 35 to 40.
@@ -500,7 +500,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(36) = LABEL_COLOR
         MY_CHECK_TXT(36) = "가솔린 점화각도 CH2 = " & RR / 2 - 64 & " °"
         SERIAL_COMM_MAIN_FUNC_2(47, RR / 2 - 64)
@@ -509,7 +509,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(37) = LABEL_COLOR
         MY_CHECK_TXT(37) = "가솔린 점화각도 CH3 = " & RR / 2 - 64 & " °"
         SERIAL_COMM_MAIN_FUNC_2(48, RR / 2 - 64)
@@ -518,7 +518,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(38) = LABEL_COLOR
         MY_CHECK_TXT(38) = "가솔린 점화각도 CH4 = " & RR / 2 - 64 & " °"
         SERIAL_COMM_MAIN_FUNC_2(49, RR / 2 - 64)
@@ -527,7 +527,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(39) = LABEL_COLOR
         MY_CHECK_TXT(39) = "가솔린 점화각도 CH5 = " & RR / 2 - 64 & " °"
         SERIAL_COMM_MAIN_FUNC_2(50, RR / 2 - 64)
@@ -536,7 +536,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(40) = LABEL_COLOR
         MY_CHECK_TXT(40) = "가솔린 점화각도 CH6 = " & RR / 2 - 64 & " °"
         SERIAL_COMM_MAIN_FUNC_2(51, RR / 2 - 64)
@@ -546,7 +546,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(55) = LABEL_COLOR
         ' Five degrees per count with a 50-degree offset: 0 gives -50, 255 gives 1225.
         MY_CHECK_TXT(55) = "가솔린 배기가스온도 =" & Format(RR * 5 - 50, "#0") & " 도"
@@ -557,7 +557,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(64) = LABEL_COLOR
         ' Raw two-byte count shown in microseconds, with no scaling.
         MY_CHECK_TXT(64) = "디젤 연료분사시간= " & Format(RR, "#0") & " usec"
@@ -567,7 +567,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(41) = LABEL_COLOR
         MY_CHECK_TXT(41) = "가솔린 인젝션분사시간CH1=" & RR / 10 & "msec"
         ' CH1 to CH6 pass store indexes 52 to 57, beside display slots 41 to 46.
@@ -577,7 +577,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(42) = LABEL_COLOR
         MY_CHECK_TXT(42) = "가솔린 인젝션분사시간CH2=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(53, RR / 10)
@@ -586,7 +586,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(43) = LABEL_COLOR
         MY_CHECK_TXT(43) = "가솔린 인젝션분사시간CH3=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(54, RR / 10)
@@ -595,7 +595,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(44) = LABEL_COLOR
         MY_CHECK_TXT(44) = "가솔린 인젝션분사시간CH4=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(55, RR / 10)
@@ -605,7 +605,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(45) = LABEL_COLOR
         MY_CHECK_TXT(45) = "가솔린 인젝션분사시간CH5=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(56, RR / 10)
@@ -614,7 +614,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(46) = LABEL_COLOR
         MY_CHECK_TXT(46) = "가솔린 인젝션분사시간CH6=" & RR / 10 & "msec"
         SERIAL_COMM_MAIN_FUNC_2(57, RR / 10)
@@ -624,7 +624,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(26) = LABEL_COLOR
         ' Same 40-degree offset as the coolant reading.
         MY_CHECK_TXT(26) = "LPi 레일 연료온도 = " & RR - 40 & " 도"
@@ -634,7 +634,7 @@ Partial Module Module1
         byte_LEN = 2
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(27) = LABEL_COLOR
         ' Two-thousandths of a bar: 20000 gives 10 bar.
         MY_CHECK_TXT(27) = "LPi 연료 레일압력 = " & RR / 2000 & " bar"
@@ -644,7 +644,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(28) = LABEL_COLOR
         MY_CHECK_TXT(28) = "LPi 연료 펌프 구동율= " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(27, RR * 100 / 255)
@@ -653,7 +653,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(59) = LABEL_COLOR
         ' Full scale 255 is 100.0 mm^3. The gauge 9 graph uses a 0 to 30 range instead: raw 255
         ' plots as 30.
@@ -669,7 +669,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(60) = LABEL_COLOR
         MY_CHECK_TXT(60) = "디젤 연료압력조절기(레일)= " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(71, Format(RR * 100 / 255, "#0.0"))
@@ -678,7 +678,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(61) = LABEL_COLOR
         MY_CHECK_TXT(61) = "디젤 연료압력조절기(펌프)= " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(72, Format(RR * 100 / 255, "#0.0"))
@@ -687,7 +687,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(63) = LABEL_COLOR
         ' Full scale 255 is 3276 mg/h.
         MY_CHECK_TXT(63) = "디젤 실린더당 흡입공기량=" & Format(RR * 3276 / 255, "#0") & "mg/h"
@@ -697,7 +697,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(56) = LABEL_COLOR
         MY_CHECK_TXT(56) = "EGR 엑추에이타듀티=" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(67, Format(RR * 100 / 255, "#0.0"))
@@ -706,7 +706,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(62) = LABEL_COLOR
         MY_CHECK_TXT(62) = "디젤 연료 온도센서 = " & RR - 40 & "도"
         SERIAL_COMM_MAIN_FUNC_2(73, RR - 40)
@@ -715,7 +715,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(65) = LABEL_COLOR
         MY_CHECK_TXT(65) = "디젤 VGT 엑추레이타듀티=" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(76, Format(RR * 100 / 255, "#0.0"))
@@ -724,7 +724,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(66) = LABEL_COLOR
         MY_CHECK_TXT(66) = "디젤 가변 스월 엑추.듀티 =" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(77, Format(RR * 100 / 255, "#0.0"))
@@ -733,7 +733,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(67) = LABEL_COLOR
         MY_CHECK_TXT(67) = "디젤 스로틀 플랩 엑추.듀티=" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(78, Format(RR * 100 / 255, "#0.0"))
@@ -742,7 +742,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(68) = LABEL_COLOR
         ' Full scale 255 is 4.80 V.
         MY_CHECK_TXT(68) = "디젤 산소 센서 전압 = " & Format(RR * 4.8 / 255, "#0.00") & " V"
@@ -752,7 +752,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(69) = LABEL_COLOR
         ' 128 is the zero point. Raw 0 gives -32.0, raw 255 gives 31.75, shown as 31.8.
         MY_CHECK_TXT(69) = "디젤 공기 과잉율 = " & Format(RR / 4 - 32, "#0.0") & " %"
@@ -762,7 +762,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(70) = LABEL_COLOR
         ' Offset of 100 degrees over a 1200-degree span: 0 gives 100, 255 gives 1300.
         MY_CHECK_TXT(70) = "디젤 산소센서 온도 = " & Format(RR * 1200 / 255 + 100, "#0") & " 도"
@@ -772,7 +772,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(71) = LABEL_COLOR
         MY_CHECK_TXT(71) = "디젤 산소센서 히터 듀티= " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(142, Format(RR * 100 / 255, "#0.0"))
@@ -781,7 +781,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(72) = LABEL_COLOR
         MY_CHECK_TXT(72) = "디젤 엔진 부하 = " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(143, Format(RR * 100 / 255, "#0.0"))
@@ -790,7 +790,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(73) = LABEL_COLOR
         MY_CHECK_TXT(73) = "엔진 토크 = " & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(144, Format(RR * 100 / 255, "#0.0"))
@@ -799,7 +799,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(74) = LABEL_COLOR
         ' Full scale 255 is 1999 m^3/h.
         MY_CHECK_TXT(74) = "디젤 CPF(DPF)배기유량= " & Format(RR * 1999 / 255, "#0") & "m^3/h"
@@ -809,7 +809,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(75) = LABEL_COLOR
         ' Full scale 255 is 3.2 bar.
         MY_CHECK_TXT(75) = "디젤 CPF(DPF)차압발생량 =" & Format(RR * 3.2 / 255, "#0.0") & "bar"
@@ -819,7 +819,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(76) = LABEL_COLOR
         MY_CHECK_TXT(76) = "디젤 VGT 전단온도 = " & Format(RR * 1200 / 255 + 100, "#0") & " 도"
         SERIAL_COMM_MAIN_FUNC_2(147, Format(RR * 1200 / 255 + 100, "#0"))
@@ -828,7 +828,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(77) = LABEL_COLOR
         MY_CHECK_TXT(77) = "디젤 CPF(DPF)전단온도 = " & Format(RR * 1200 / 255 + 100, "#0") & " 도"
         SERIAL_COMM_MAIN_FUNC_2(148, Format(RR * 1200 / 255 + 100, "#0"))
@@ -837,7 +837,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(78) = LABEL_COLOR
         ' Full scale 255 is 32.0 bar.
         MY_CHECK_TXT(78) = "디젤 CPF(DPF)전단압력 = " & Format(RR * 32 / 255, "#0.0") & " bar"
@@ -847,7 +847,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(58) = LABEL_COLOR
         MY_CHECK_TXT(58) = "디젤 연료 분사 각도 = " & Format(RR / 4, "#0.0") & "  °"
         SERIAL_COMM_MAIN_FUNC_2(69, Format(RR / 4, "#0.0"))
@@ -856,7 +856,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(57) = LABEL_COLOR
         MY_CHECK_TXT(57) = "EGR 위치센서 =" & Format(RR * 100 / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(68, Format(RR * 100 / 255, "#0.0"))
@@ -865,7 +865,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(79) = LABEL_COLOR
         ' Two percent per count: 255 gives 510.0%.
         MY_CHECK_TXT(79) = "디젤 DPF매연 축척비율 = " & Format(RR * 510 / 255, "#0.0") & "%"
@@ -875,7 +875,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(80) = LABEL_COLOR
         ' About 25.6 km per count: 255 gives 6528 km.
         MY_CHECK_TXT(80) = "디젤 DPF재생중 운행거리= " & Format(RR * 6528 / 255, "#0") & "km"
@@ -885,7 +885,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(81) = LABEL_COLOR
         ' About 252 km per count: 255 gives 64256 km.
         MY_CHECK_TXT(81) = "디젤 DPF재생후 운행거리=" & Format(RR * 64256 / 255, "#0") & "km"
@@ -895,7 +895,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(82) = LABEL_COLOR
         ' Full scale 255 is 652 g.
         MY_CHECK_TXT(82) = "디젤 DPF 매연 축적량 = " & Format(RR * 652 / 255, "#0") & " g"
@@ -905,7 +905,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(83) = LABEL_COLOR
         MY_CHECK_TXT(83) = "디젤 DPF 요구 공기량 = " & Format(RR * 6528 / 255, "#0") & "mg/st"
         SERIAL_COMM_MAIN_FUNC_2(154, Format(RR * 6528 / 255, "#0"))
@@ -914,7 +914,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(84) = LABEL_COLOR
         ' Same 40-degree offset as the other temperatures: raw 0 gives -40.
         MY_CHECK_TXT(84) = "디젤 DPF온도제어 설정값 = " & Format(RR - 40, "#0") & "도"
@@ -924,7 +924,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(85) = LABEL_COLOR
         ' The divisor is 127, not 255. Raw 127 gives 325 and raw 255 gives about 653 after
         ' rounding. The next two blocks use the same scale.
@@ -935,7 +935,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(86) = LABEL_COLOR
         MY_CHECK_TXT(86) = "디젤 DPF능동적 재생량= " & Format(RR * 325 / 127, "#0") & "mg/st"
         SERIAL_COMM_MAIN_FUNC_2(157, Format(RR * 325 / 127, "#0"))
@@ -944,7 +944,7 @@ Partial Module Module1
         byte_LEN = 1
         LOOP_IN_BUFF = Left(IN_BUFF, byte_LEN * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        RR = SERIAL_COMM_MAIN_FUNC_4(byte_LEN)
+        RR = IN_DATA_VALUE_READ(byte_LEN)
         MY_CHECK_COLOR(87) = LABEL_COLOR
         MY_CHECK_TXT(87) = "디젤 DPF 매연 배출량= " & Format(RR * 325 / 127, "#0") & "mg/st"
         SERIAL_COMM_MAIN_FUNC_2(158, Format(RR * 325 / 127, "#0"))

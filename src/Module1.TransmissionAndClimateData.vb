@@ -28,10 +28,10 @@ Partial Module Module1
 
 
         ' LOOP_IN_BUFF is overwritten with just this field, padded with "00", and must be set
-        ' before SERIAL_COMM_MAIN_FUNC_4 is called. If bb has run out, the field is just "00".
+        ' before IN_DATA_VALUE_READ is called. If bb has run out, the field is just "00".
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(106) = LABEL_COLOR
         ' Offset of 40, for example raw 130 gives 90 degrees and raw 0 gives -40.
@@ -47,7 +47,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(101) = LABEL_COLOR
         MY_CHECK_TXT(101) = "미션 기어 위치 = " & (aa)
@@ -60,7 +60,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         ' Only 0 to 5 assign ff, and 3, 4 and 5 all give "Sp". Any other value leaves it empty.
         ff = ""
@@ -95,7 +95,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(103) = LABEL_COLOR
         ' Scales 0-255 to percent, for example 255 gives 100.0 and 128 gives 50.2.
@@ -109,7 +109,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(104) = LABEL_COLOR
         MY_CHECK_TXT(104) = "미션 댐퍼 클러치 듀티 = " & Format((aa * 100) / 255, "#0.0") & " %"
@@ -127,7 +127,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(105) = LABEL_COLOR
         ' Quarter-rpm resolution with an offset of 512, for example raw 2048 gives 0 rpm and raw
@@ -144,7 +144,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         ' Only 0 to 6 assign ff. Other values leave it empty.
         ff = ""
@@ -180,7 +180,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(108) = LABEL_COLOR
         MY_CHECK_TXT(108) = "미션 LR 솔레노이드 듀티 = " & Format((aa * 100) / 255, "#0.0") & " %"
@@ -192,7 +192,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
 
         MY_CHECK_COLOR(109) = LABEL_COLOR
@@ -205,7 +205,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
 
         MY_CHECK_COLOR(110) = LABEL_COLOR
@@ -218,7 +218,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(111) = LABEL_COLOR
         MY_CHECK_TXT(111) = "미션 OD 솔레노이드 듀티 =" & Format((aa * 100) / 255, "#0.0") & " %"
@@ -232,7 +232,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
 
         MY_CHECK_COLOR(112) = LABEL_COLOR
@@ -245,7 +245,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(113) = LABEL_COLOR
         MY_CHECK_TXT(113) = "미션 압력조절 솔레노이드= " & Format((aa * 100) / 255, "#0.0") & " %"
@@ -278,7 +278,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(130) = LABEL_COLOR
         ' Half-degree steps with an offset of 40, for example raw 180 gives 50.0 and raw 80 gives
@@ -291,7 +291,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(121) = LABEL_COLOR
         MY_CHECK_TXT(121) = "공조기 실내온도센서 = " & Format((aa / 2) - 40, "#0.0") & " 도"
@@ -304,7 +304,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(122) = LABEL_COLOR
         MY_CHECK_TXT(122) = "공조기 외기온도센서 = " & Format((aa / 2) - 40, "#0.0") & " 도"
@@ -318,7 +318,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
 
         MY_CHECK_COLOR(123) = LABEL_COLOR
@@ -331,7 +331,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(124) = LABEL_COLOR
         ' The raw value is used directly as percent, with no scaling.
@@ -346,7 +346,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(125) = LABEL_COLOR
         ' Scales 0-255 to 0-5 V, for example 51 gives 1.00 V. The gauge text shows one decimal
@@ -362,7 +362,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(126) = LABEL_COLOR
         MY_CHECK_TXT(126) = "공조기 일사량 센서 전압 = " & Format((aa * 5) / 255, "#0.00") & " V"
@@ -374,7 +374,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(127) = LABEL_COLOR
         MY_CHECK_TXT(127) = "공조기 에어 믹스 스위치 = " & Format((aa * 100) / 255, "#0.0") & " %"
@@ -387,7 +387,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
         MY_CHECK_COLOR(128) = LABEL_COLOR
         MY_CHECK_TXT(128) = "공조기 토출구 위치 센서 = " & Format((aa * 100) / 255, "#0.0") & " %"
         SERIAL_COMM_MAIN_FUNC_2(128, Format((aa * 100) / 255, "#0.0"))
@@ -398,7 +398,7 @@ Partial Module Module1
 
         LOOP_IN_BUFF = Left(bb, cc * 2)
         LOOP_IN_BUFF = "00" & LOOP_IN_BUFF
-        aa = SERIAL_COMM_MAIN_FUNC_4(cc)
+        aa = IN_DATA_VALUE_READ(cc)
 
         MY_CHECK_COLOR(129) = LABEL_COLOR
 

@@ -15,7 +15,7 @@ Partial Module Module1
     Public IN_DATA_CHECK_ERR As Integer
 
 
-    Public EMUL_MODE_FLAG1 As Long
+    Public EMUL_MODE_COUNT As Long
     Public EMUL_MODE_FLAG As Integer
     Public SET_SERIAL_PORT As Integer
 
@@ -79,7 +79,7 @@ Partial Module Module1
     Public PDA_POWER_OFF_CALCEL_FLAG As Integer
 
 
-    Dim MAIN_TITLE_COUNT As Long
+    Dim REPLY_WAIT_COUNT As Long
 
     Dim pp As Long
     Dim pp1 As Long
